@@ -1,0 +1,22 @@
+Imports System.Windows.Forms
+Namespace Helpers
+
+    Friend Class Forms
+        ''' <summary>
+        ''' CreateParams is a class, so the object passed in is changed and returned. When drop
+        ''' shadows are not supported, it comes back unchanged.
+        ''' </summary>
+        Friend Shared Function GetCreateParamsForDropShadow(ByVal myBaseParams As CreateParams) As CreateParams
+            Dim returnValue As CreateParams = myBaseParams
+
+            If OSFeature.IsPresent(SystemParameter.DropShadow) Then
+                returnValue.ClassStyle = &H20808
+                returnValue.Style = CType(&H84000000, Integer)
+                returnValue.ExStyle = &H88
+            End If
+
+            Return returnValue
+        End Function
+    End Class
+
+End Namespace
