@@ -73,7 +73,7 @@ Public Class System
             Throw New ArgumentException("The FileName property is null (Nothing in Visual Basic). It needs to be set using the constructor.", "FileName")
         End If
 
-        Xml.Save(Of System)(Me, Me.FileName)
+        Xml.Save(Me, Me.FileName)
 
     End Sub
 

@@ -36,51 +36,51 @@ Class Keyboard
                     Comics.Comic.SelectNextNewUnreadComic()
                 End If
 
-            Case InputAction.GoPrevious
+            Case InputAction.ViewPreviousComicStrip
                 Forms.Main.mnuGoPrevious.PerformClick()
 
-            Case InputAction.GoNext
+            Case InputAction.ViewNextComicStrip
                 Forms.Main.mnuGoNext.PerformClick()
 
-            Case InputAction.GoFirst
+            Case InputAction.ViewFirstComicStrip
                 Forms.Main.mnuGoFirst.PerformClick()
 
-            Case InputAction.GoLast
+            Case InputAction.ViewLastComicStrip
                 Forms.Main.mnuGoLast.PerformClick()
 
-            Case InputAction.Execute
+            Case InputAction.VisitComicOnline
                 Forms.Main.ctxComicImage_ViewWebPage.PerformClick()
 
-            Case InputAction.Open
+            Case InputAction.DownloadComic
                 ' The handler is called directly with a null EventArgs, so it must not read e.
                 Forms.Main.lvwComics_DoubleClick(Forms.Main.lvwComics, Nothing)
 
-            Case InputAction.Clear
+            Case InputAction.CloseComic
                 Forms.Main.mnuEdit_ClearComicImage.PerformClick()
 
-            Case InputAction.Rename
+            Case InputAction.RenameComic
                 ' The archive browser may not be open; these actions then do nothing.
                 If Forms.ArchiveBrowser IsNot Nothing Then
                     Forms.ArchiveBrowser.tbrMain_Rename.PerformClick()
                 End If
 
-            Case InputAction.OpenContainingFolder
+            Case InputAction.LocateComic
                 If Forms.ArchiveBrowser IsNot Nothing Then
                     Forms.ArchiveBrowser.tbrMain_OpenContainingFolder.PerformClick()
                 End If
 
-            Case InputAction.Refresh
+            Case InputAction.ReloadComicsDatabase
                 Forms.Main.mnuComics_Definitions_Reload.PerformClick()
 
-            Case InputAction.Delete
+            Case InputAction.DeleteComic
                 If Forms.ArchiveBrowser IsNot Nothing Then
                     Forms.ArchiveBrowser.tbrMain_Delete.PerformClick()
                 End If
 
-            Case InputAction.FullScreen
+            Case InputAction.ToggleFullscreen
                 Forms.Main.mnuTools_FullScreen.PerformClick()
 
-            Case InputAction.ShowHideApplication
+            Case InputAction.HideApplication
                 ' In full screen this key leaves full screen instead of hiding the window.
                 If Gui.IsFullscreen Then
                     Forms.Main.mnuTools_FullScreen.PerformClick()
@@ -88,7 +88,7 @@ Class Keyboard
                     Forms.ToggleMainWindow()
                 End If
 
-            Case InputAction.Quit
+            Case InputAction.Exit
                 Forms.Main.mnuFile_Exit.PerformClick()
 
             ' An action with no case here shows an error box instead of being ignored silently.

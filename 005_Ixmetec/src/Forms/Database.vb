@@ -7,7 +7,7 @@ Friend Class Database
 
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
-            Return Helpers.Forms.GetCreateParamsForDropShadow(MyBase.CreateParams)
+            Return Global.Ixmetec.General.Utility.Windows.Forms.GetCreateParamsForDropShadow(MyBase.CreateParams)
         End Get
     End Property
 

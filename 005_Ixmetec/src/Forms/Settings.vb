@@ -32,7 +32,7 @@ Namespace Forms
             prpSettings.SelectedObject = Common.Settings.Main
 
             ' See if Ixmetec is set to start with Windows.
-            InitialStartWithWindowsState = Helpers.Registry.Common.DoesStartWithWindows("Comical")
+            InitialStartWithWindowsState = Global.Ixmetec.General.Utility.Win32.Registry.Common.DoesStartWithWindows("Comical")
             ' Kept so OK writes the registry only when the checkbox differs from this starting
             ' state.
             chkStartWithWindows.Checked = InitialStartWithWindowsState
@@ -74,7 +74,7 @@ Namespace Forms
             ' Update Registry with the user's selection for running Ixmetec with Windows.
             If (Environment.OSVersion.Platform = PlatformID.Win32NT Or Environment.OSVersion.Platform = PlatformID.Win32S Or Environment.OSVersion.Platform = PlatformID.Win32Windows Or Environment.OSVersion.Platform = PlatformID.WinCE) AndAlso chkStartWithWindows.Checked <> InitialStartWithWindowsState Then
                 ' A registry failure only warns. Settings are still saved afterwards.
-                If Not Helpers.Registry.Common.StartWithWindows("Comical", Locations.File.Application, "-minimised", chkStartWithWindows.Checked) Then
+                If Not Global.Ixmetec.General.Utility.Win32.Registry.Common.StartWithWindows("Comical", Locations.File.Application, "-minimised", chkStartWithWindows.Checked) Then
                     MessageBox.Show("That was an error accessing the registry. Ixmetec may not have the required permissions.", "Start with Windows", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
             End If

@@ -7,5 +7,6 @@ Public Enum ModuleExitCode
     LaunchError
     ReloadSettings
     SettingsCancelled
+    SaveSettings
 End Enum
 End Namespace

@@ -52,7 +52,7 @@ Friend Class Xml
         End Try
 
         Try
-            Using objWriter As XmlTextWriter = New XmlTextWriter(tempFileName, System.Text.Encoding.UTF8)
+            Using objWriter As XmlTextWriter = New XmlTextWriter(tempFileName, Global.System.Text.Encoding.UTF8)
                 objWriter.Formatting = Formatting.Indented
                 objWriter.Indentation = 1
                 objWriter.IndentChar = Chr(9)

@@ -355,7 +355,7 @@ Friend Class Main
 
         Select Case SelectedInputItem.Action
 
-            Case Input.InputAction.NoAction
+            Case Input.InputAction.None
                 sDescription = "No action is performed."
 
             Case Input.InputAction.CloseComic

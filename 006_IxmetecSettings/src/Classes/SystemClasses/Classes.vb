@@ -315,19 +315,19 @@ Namespace Classes.UserClasses
          Global.System.ComponentModel.Category("Interface"),
          Global.System.ComponentModel.Browsable(True),
          Global.System.ComponentModel.Description("If True, Ixmetec will add an icon to the system tray that allows you to optionally hide the main window. Default is True.")>
-        Public Property ShowTrayIcon As Boolean
+        Public Property ShowTrayIcon As Boolean = True
 
         <Global.System.ComponentModel.Description("If enabled, any notable events (eg. new comic updates) will be displayed as a balloon in the systray if the main window isn't visible. Default is True."),
          Global.System.ComponentModel.Browsable(True),
          Global.System.ComponentModel.Category("Interface"),
          Global.System.ComponentModel.DefaultValue(True)>
-        Public Property ShowTrayNotifications As Boolean
+        Public Property ShowTrayNotifications As Boolean = True
 
         <Global.System.ComponentModel.Category("Interface"),
          Global.System.ComponentModel.Browsable(True),
          Global.System.ComponentModel.Description("If True, resting the mouse cursor over a comic image will display its alt-text as a tooltip, if it has one. This is in addition to displaying alt-text directly below the image."),
          Global.System.ComponentModel.DefaultValue(True)>
-        Public Property ShowAltTextOnImageHover As Boolean
+        Public Property ShowAltTextOnImageHover As Boolean = True
 
         <Global.System.ComponentModel.Description("If enabled, any displayed comic will be cleared and the Welcome screen will be shown. Enable this to save memory if Ixmetec is always running. Default is False."),
          Global.System.ComponentModel.Browsable(True),
@@ -339,13 +339,13 @@ Namespace Classes.UserClasses
          Global.System.ComponentModel.Category("Interface"),
          Global.System.ComponentModel.Browsable(True),
          Global.System.ComponentModel.DefaultValue(GetType(Enumeration.ImagePosition), "MiddleCentre")>
-        Public Property ComicImagePosition As Enumeration.ImagePosition
+        Public Property ComicImagePosition As Enumeration.ImagePosition = Enumeration.ImagePosition.MiddleCentre
 
         <Global.System.ComponentModel.Category("Interface"),
          Global.System.ComponentModel.Browsable(True),
          Global.System.ComponentModel.Description("The amount of padding to place around a comic image if Alt-Text for that comic isn't being shown."),
          Global.System.ComponentModel.DefaultValue(GetType(Padding), "0,10,0,14")>
-        Public Property ComicImagePadding As Padding
+        Public Property ComicImagePadding As Padding = New Padding(0, 10, 0, 14)
 
     End Class
 
@@ -353,7 +353,7 @@ Namespace Classes.UserClasses
     ''' Settings for update-check connections. The count is clamped in the setter.
     ''' </summary>
     <Serializable>
-    Public Class Network
+    Partial Public Class Network
 
         Private _updateCheckerThreads As Integer = 25
 

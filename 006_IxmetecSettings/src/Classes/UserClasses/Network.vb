@@ -6,7 +6,7 @@ Namespace Classes.UserClasses
 ''' Network and update-check settings. With no constructor, a new instance has both flags False, a
 ''' Nothing proxy address and port 0.
 ''' </summary>
-Public Class Network
+Partial Public Class Network
 
     Private _AutoCheckForNewIxmetecRelease As Boolean
     Private _AutoUpdateChecker As Boolean

@@ -1,12 +1,12 @@
 Imports System.Windows.Forms
-Namespace Helpers
+Namespace Utility.Windows
 
-    Friend Class Forms
+    Public Class Forms
         ''' <summary>
         ''' CreateParams is a class, so the object passed in is changed and returned. When drop
         ''' shadows are not supported, it comes back unchanged.
         ''' </summary>
-        Friend Shared Function GetCreateParamsForDropShadow(ByVal myBaseParams As CreateParams) As CreateParams
+        Public Shared Function GetCreateParamsForDropShadow(ByVal myBaseParams As CreateParams) As CreateParams
             Dim returnValue As CreateParams = myBaseParams
 
             If OSFeature.IsPresent(SystemParameter.DropShadow) Then

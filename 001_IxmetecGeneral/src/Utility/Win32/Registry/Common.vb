@@ -1,8 +1,8 @@
 Imports Microsoft.Win32
 
-Namespace Helpers.Registry
+Namespace Utility.Win32.Registry
 
-    Friend Class Common
+    Public Class Common
 
         Public Sub New()
         End Sub
@@ -15,7 +15,7 @@ Namespace Helpers.Registry
         ' should just execute the desired application without trying to fire up 
         ' explorer or something).
         ' ============================================================================
-        Friend Overloads Shared Function GetExecutablePath(ByVal executableFilename As String) As String
+        Public Overloads Shared Function GetExecutablePath(ByVal executableFilename As String) As String
 
             ' Null gives Nothing (not found), but an empty name gives "" (the "in the path"
             ' result). The two must not be swapped.
@@ -40,7 +40,7 @@ Namespace Helpers.Registry
             Return Nothing
 
         End Function
-        Friend Overloads Shared Function GetKeyValue(ByVal hive As Microsoft.Win32.RegistryKey, ByVal path As String, ByVal key As String) As String
+        Public Overloads Shared Function GetKeyValue(ByVal hive As Microsoft.Win32.RegistryKey, ByVal path As String, ByVal key As String) As String
 
             Try
                 ' A null hive falls back to HKEY_LOCAL_MACHINE. key names the value to read. A
@@ -65,7 +65,7 @@ Namespace Helpers.Registry
         ' STARTUP WITH WINDOWS
         ' Enables or disables a program so that it starts with the user
         ' ============================================================================
-        Friend Shared Function StartWithWindows(ByVal name As String, ByVal fileName As String, ByVal parameters As String, ByVal enable As Boolean) As Boolean
+        Public Shared Function StartWithWindows(ByVal name As String, ByVal fileName As String, ByVal parameters As String, ByVal enable As Boolean) As Boolean
 
             Dim key As Microsoft.Win32.RegistryKey = Nothing
             Dim success As Boolean = False
@@ -106,7 +106,7 @@ Namespace Helpers.Registry
         ' Returns whether or not the application is set up to run automatically
         ' at startup
         ' ============================================================================
-        Friend Shared Function DoesStartWithWindows(ByVal name As String) As Boolean
+        Public Shared Function DoesStartWithWindows(ByVal name As String) As Boolean
 
             ' A null or empty name returns False without opening the registry.
             If name Is Nothing OrElse name.Length = 0 Then Return False
