@@ -1136,7 +1136,8 @@ namespace VellaZa.Libraries.Comic
             downloadedFile = System.IO.Path.ChangeExtension(downloadedFile, Utility.Imaging.GetImageFormatExtension(downloadedFile));
 
             // An existing file counts as already downloaded. The item is returned with
-            // AlreadyExists set and no image loaded.
+            // AlreadyExists set and no image loaded; any other download clears it.
+            AlreadyExists = false;
             if (File.Exists(downloadedFile))
             {
                 comic.DownloadedFile = downloadedFile;
@@ -1835,7 +1836,7 @@ namespace VellaZa.Libraries.Comic
             }
 
             // An absolute value is taken as is. A value without a leading slash is appended to the
-            // folder. A value with a leading slash is joined to the scheme and host.
+            // folder. A value with a leading slash is joined to the scheme, host and port.
             if (attValue.StartsWith(uri.Scheme))
             {
                 url = attValue;
@@ -1846,7 +1847,7 @@ namespace VellaZa.Libraries.Comic
             }
             else if (attValue.StartsWith("/"))
             {
-                url = uri.Scheme + Uri.SchemeDelimiter + uri.Host + attValue;
+                url = uri.Scheme + Uri.SchemeDelimiter + uri.Authority + attValue;
             }
             else
             {
@@ -1941,7 +1942,7 @@ namespace VellaZa.Libraries.Comic
             }
             else if (tempLink.StartsWith("/"))
             {
-                url = uri.Scheme + Uri.SchemeDelimiter + uri.Host + tempLink;
+                url = uri.Scheme + Uri.SchemeDelimiter + uri.Authority + tempLink;
             }
             else
             {
