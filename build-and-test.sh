@@ -1,7 +1,11 @@
 #!/usr/bin/env bash
-# Builds every part (Ixmetec.sln) and runs every test assembly under Mono and Xvfb.
-set -eu
+# Builds every part (Ixmetec.sln) and runs each test assembly under Mono and Xvfb, one process each.
+set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-dotnet build Ixmetec.sln -nologo -v q
-xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe tests/*/bin/Debug/*.Tests.dll -parallel none
+dotnet build Ixmetec.sln -nologo -v q || exit 1
+status=0
+for tests in tests/*/bin/Debug/*.Tests.dll; do
+  xvfb-run -a mono ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe "$tests" -parallel none -noappdomain || status=1
+done
+exit $status

@@ -13,8 +13,7 @@ Public Class ComicSite
         Url = "http://127.0.0.1:" & FreePort() & "/"
         Listener.Prefixes.Add(Url)
         Listener.Start()
-        Dim serving As New Thread(AddressOf Serve) With {.IsBackground = True}
-        serving.Start()
+        Listener.BeginGetContext(AddressOf Serve, Nothing)
     End Sub
 
     Public Shared Function FreePort() As Integer
@@ -43,19 +42,19 @@ Public Class ComicSite
         End SyncLock
     End Sub
 
-    Private Sub Serve()
-        While Listener.IsListening
-            Try
-                Dim context = Listener.GetContext()
-                Dim body As Byte() = Nothing
-                SyncLock Pages
-                    Pages.TryGetValue(context.Request.Url.AbsolutePath.Replace("/prev/", "/").Replace("/next/", "/"), body)
-                End SyncLock
-                If body Is Nothing Then context.Response.StatusCode = 404 Else context.Response.OutputStream.Write(body, 0, body.Length)
-                context.Response.Close()
-            Catch ex As Exception
-            End Try
-        End While
+    ' Served from the listener's callbacks, so no thread of its own is left blocked when Mono exits.
+    Private Sub Serve(result As IAsyncResult)
+        Try
+            Dim context = Listener.EndGetContext(result)
+            Listener.BeginGetContext(AddressOf Serve, Nothing)
+            Dim body As Byte() = Nothing
+            SyncLock Pages
+                Pages.TryGetValue(context.Request.Url.AbsolutePath.Replace("/prev/", "/").Replace("/next/", "/"), body)
+            End SyncLock
+            If body Is Nothing Then context.Response.StatusCode = 404 Else context.Response.OutputStream.Write(body, 0, body.Length)
+            context.Response.Close()
+        Catch ex As Exception
+        End Try
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
