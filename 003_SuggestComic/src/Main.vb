@@ -147,7 +147,7 @@ Partial Friend Class Main
             ' SendRequest never returns Nothing. The reply is "STATUS^message", with "|" marking
             ' line breaks in the message, so "OK^Thanks|Bye" shows "Thanks" and "Bye" on two
             ' lines.
-            Dim response As String = SendRequest("http://services.suggest-host.example/ixmetec/suggestcomic.php", request, Application.ProductName).Replace("|", vbCrLf)
+            Dim response As String = SendRequest(Common.Locations.Web.SuggestComic, request, Application.ProductName).Replace("|", vbCrLf)
             If response IsNot Nothing AndAlso response.Length > 0 Then
                 Dim responses() As String = response.Split("^")
                 ' Success requires the first part to be exactly "OK".
