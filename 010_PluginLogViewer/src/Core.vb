@@ -18,14 +18,14 @@ Public Class Core
 #Region " Gui Setup "
     Friend Shared Function SetupGui() As InitialiseResult
         ' The flag stops repeated calls from inserting a second menu entry and separator.
-        If IsGuiSetup Then Return InitialiseResult.OK
+        If IsGuiSetup Then Return InitialiseResult.Successful
 
         ' Tools
         Dim mnuIxmetecTools As ToolStripMenuItem = DirectCast(Services.Gui.FindMenuItemByName("mnuTools"), ToolStripMenuItem)
 
         If mnuIxmetecTools Is Nothing Then
-            Services.Logging.AddEntry(Logging.LogType.Warning, "Log Viewer", "The Edit menu doesn't seem to be present within Ixmetec's interface. Has another plugin removed/renamed it?")
-            Return InitialiseResult.Fail
+            Services.Logging.AddEntry(Logging.LogType.Warning, "Log Viewer", "The Tools menu doesn't seem to be present within Ixmetec's interface. Has another plugin removed/renamed it?")
+            Return InitialiseResult.Failed
         End If
 
         ' Tools | Display Logs...
@@ -38,7 +38,7 @@ Public Class Core
         mnuIxmetecTools.DropDownItems.Insert(1, New ToolStripSeparator() With {.Name = "mnuTools_DisplayLogs_Seperator_LV"})
 
         IsGuiSetup = True
-        Return InitialiseResult.OK
+        Return InitialiseResult.Successful
     End Function
 
     Friend Shared Sub RemoveGui()
@@ -49,7 +49,7 @@ Public Class Core
 
         ' Items are found again by the names given in SetupGui, so those names must stay in step.
         If mnuIxmetecTools_DisplayLogs IsNot Nothing Then
-            mnuIxmetecTools_DisplayLogs.GetCurrentParent.Items.Remove(mnuIxmetecTools_DisplayLogs)
+            mnuIxmetecTools_DisplayLogs.Owner.Items.Remove(mnuIxmetecTools_DisplayLogs)
         End If
 
         ' [Sep]

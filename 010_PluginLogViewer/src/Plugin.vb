@@ -30,8 +30,8 @@ Public Class Plugin
         Return Core.SetupGui()
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-
+    Public Sub Dispose() Implements IPlugin.Dispose
+        Core.RemoveGui()
     End Sub
 #End Region
 

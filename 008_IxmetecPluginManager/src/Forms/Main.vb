@@ -97,6 +97,13 @@ Friend Class Main
     End Sub
 
     Private Sub tbrMain_DeletedSelectedPlugins_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrMain_DeletedSelectedPlugins.Click
+        ' Confirm with the user that they really want to delete them from disk...
+        If MessageBox.Show("Are you sure you want to delete the " & Me.lvwPlugins.SelectedItems.Count & " selected plugin(s) from disk?", "Delete Selected Plugin(s)", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then Return
+        Dim selected As New List(Of Container)
+        For Each lvi As ListViewItem In Me.lvwPlugins.SelectedItems
+            selected.Add(lvi.Tag)
+        Next
+        Plugins.Installer.DeletePlugins(selected)
     End Sub
 
     Private Sub tbrMain_PluginDetails_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrMain_PluginDetails.Click
