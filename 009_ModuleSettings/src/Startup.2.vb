@@ -1,8 +1,6 @@
-Public Class Startup
+Partial Public Class Startup
 
     Friend Shared Property Arguments() As String()
-
-    Friend Shared Property ExitCode() As Ixmetec.Settings.Enumeration.ModuleExitCode = Nothing
 
     <STAThread()>
     Public Shared Sub Main(ByVal args() As String)

@@ -7,7 +7,7 @@ Imports System.Security.Permissions
 ''' that is when it sets Common.Module.Name.
 ''' </summary>
 <AttributeUsage(AttributeTargets.Assembly)>
-Public NotInheritable Class Startup
+Public NotInheritable Partial Class Startup
 
     Inherits Attribute
 

@@ -31,7 +31,7 @@ Class MainOld
 
         'Load the database.
         Comics = New Comics(Common.Locations.File.Comics, Nothing, Nothing)
-        Comics.Load()
+        If Not Comics.Load() Then Comics = Nothing
 
         'If there isn't a database then provide the relevant information.
         If Comics Is Nothing Then
@@ -93,6 +93,8 @@ Class MainOld
     Private Sub Database_LostFocus(ByVal sender As Object, _
                                    ByVal e As EventArgs) Handles MyBase.LostFocus
 
+        ' Under Mono, closing destroys the window, which raises LostFocus again while it is disposed.
+        If Disposing Then Exit Sub
         Close()
 
     End Sub

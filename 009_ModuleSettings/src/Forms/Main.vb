@@ -89,7 +89,7 @@ Friend Class Main
         ' default.
         If txtArchival_Location.TextLength > 0 Then dlgFolder.SelectedPath = txtArchival_Location.Text
 
-        If dlgFolder.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+        If dlgFolder.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
             txtArchival_Location.Text = dlgFolder.SelectedPath
         End If
 
@@ -184,6 +184,8 @@ Friend Class Main
         With lvwInput_Shortcuts
 
             .BeginUpdate()
+            ' only the new item stays selected, so the editors below load it rather than an older one
+            .SelectedItems.Clear()
             ' add the item to the list view
             .Items.Add(oListViewItem)
             ' Selecting the new item raises SelectedIndexChanged, which loads its default key and
@@ -731,6 +733,7 @@ Friend Class Main
         ' Additions and removals therefore take effect here, and removed shortcuts do not survive.
         Dim I As ListViewItem
         For Each I In lvwInput_Shortcuts.Items
+            DirectCast(I.Tag, Input.InputItem).Enabled = I.Checked
             SettingsUser.Input.Items.Add(DirectCast(I.Tag, Input.InputItem))
         Next
 
