@@ -54,6 +54,7 @@ Public Class Startup
         ' False and this process quits before showing anything.
         Dim mutex As New System.Threading.Mutex(True, "bqs_comical", firstInstance)
         If (Not firstInstance) Then Exit Sub
+        If Not LockInstanceFile() Then Exit Sub
 
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
@@ -151,6 +152,22 @@ Public Class Startup
     End Sub
 
     Private Shared hideSplash As Boolean
+
+    ''' <summary>
+    ''' Under Mono a named mutex is seen by its own process only, so a lock on a file in the temp
+    ''' folder, which every process sees, keeps a second instance out as well. The lock is held
+    ''' until the process ends.
+    ''' </summary>
+    Private Shared instanceLock As IO.FileStream
+    Private Shared Function LockInstanceFile() As Boolean
+        Try
+            instanceLock = New IO.FileStream(IO.Path.Combine(IO.Path.GetTempPath, "bqs_comical.lock"), IO.FileMode.OpenOrCreate, IO.FileAccess.ReadWrite, IO.FileShare.ReadWrite)
+            instanceLock.Lock(0, 1)
+            Return True
+        Catch ex As IO.IOException
+            Return False
+        End Try
+    End Function
 
 #End Region
 

@@ -31,7 +31,7 @@ Class Archive
 
         ' Each comic's strips live in a folder named after the comic under the configured archive
         ' path.
-        Dim comicArchivePath As String = Combine(Settings.Main.ArchivePath, comicName)
+        Dim comicArchivePath As String = Combine(Common.Settings.Main.ArchivePath, comicName)
 
         ' Get a listing files for comicName
         If Comic.CurrentComic IsNot Nothing AndAlso Comic.CurrentComic.Name = comicName Then
@@ -122,7 +122,7 @@ Class Archive
         List = Helpers.Path.GetFiles(virtualComic.Directory, Helpers.Imaging.SupportedFormats,
                                     True,
                                     IO.SearchOption.AllDirectories)
-        Comic.LoadAltText(virtualComic.Name)
+        Comic.LoadAltText(virtualComic.Directory)
         ' Shows the archive browser (if it's not closed)
         ArchiveBrowser.Display(True)
 

@@ -7,7 +7,24 @@ Friend Class Forms
     Friend Shared Database As Ixmetec.Forms.Database
     Friend Shared Settings As Ixmetec.Forms.Settings
     Friend Shared About As Ixmetec.Forms.About
+    Friend Shared Splash As Ixmetec.Forms.Splash
 #End Region
+
+    ''' <summary>
+    ''' Shown before the settings load; Startup.StartupSplashStatus writes on it and the main
+    ''' window closes it once it has loaded.
+    ''' </summary>
+    Friend Shared Sub ShowSplash()
+        Splash = New Ixmetec.Forms.Splash
+        Splash.Show()
+        Splash.Refresh()
+    End Sub
+    ''' <summary>
+    ''' Hides or shows the main window, as its tray menu item does.
+    ''' </summary>
+    Friend Shared Sub ToggleMainWindow()
+        Main.ctxSystray_ToggleWindow.PerformClick()
+    End Sub
 
     Friend Shared Sub ShowImportDirectory(ByVal directory As String)
         Dim out As New Ixmetec.Forms.ImportDirectory(directory)

@@ -13,6 +13,7 @@ Namespace Common
             Friend Shared ApplicationData As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Comical")
             Friend Shared ComicsArchive As String = IO.Path.Combine(ApplicationData, "Archive")
             Friend Shared Tools As String = IO.Path.Combine(Application, "Tools")
+            Friend Shared Plugins As String = IO.Path.Combine(Application, "Plugins")
             Friend Shared Temp As String = IO.Path.GetTempPath
         End Class ' Paths
 
@@ -31,6 +32,8 @@ Namespace Common
             Friend Shared ComicsUser As String = IO.Path.Combine(Path.ApplicationData, "ComicsUser.xml")
             Friend Shared ComicsVirtual As String = IO.Path.Combine(Path.ComicsArchive, "Virtual.ini")
             Friend Shared Settings As String = IO.Path.Combine(Path.ApplicationData, "Settings.xml")
+            Friend Shared SettingsUser As String = IO.Path.Combine(Path.ApplicationData, "SettingsUser.xml")
+            Friend Shared SettingsSystem As String = IO.Path.Combine(Path.ApplicationData, "SettingsSystem.xml")
             Friend Shared ReadMe As String = IO.Path.Combine(Path.Application, "Ixmetec.txt")
             Friend Shared DeveloperPreview As String = IO.Path.Combine(Path.ApplicationData, "DeveloperPreview.tmp")
 
@@ -52,6 +55,10 @@ Namespace Common
             Friend Const Donation As String = "http://www.makersite.example/donate.php"
             Friend Const Ixmetec As String = "http://software.makersite.example/?id=ixmetec"
             Friend Const Database As String = "http://software.makersite.example/downloads/updates/Comical/Comics.7z"
+            ''' <summary>
+            ''' A text file holding the latest program version, e.g. 3.2.0.0.
+            ''' </summary>
+            Friend Const Version As String = "http://software.makersite.example/downloads/updates/Comical/Version.txt"
             Friend Const Twitter As String = "http://twitter.com/example_user"
             Friend Const Forum As String = "http://software.makersite.example/?id=ixmetec&view=forum"
             Friend Const Wiki As String = "http://software.makersite.example/?id=ixmetec&view=wiki"

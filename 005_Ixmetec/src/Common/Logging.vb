@@ -8,6 +8,12 @@ Namespace Common
     Friend Class Logging
         Friend Shared Log As New List(Of Ixmetec.Types.LogItem)
         Friend Shared DevelopersLog As New List(Of Ixmetec.Types.DeveloperLogItem)
+        ''' <summary>
+        ''' The same entries as Log, in the shared log type that plug-ins read (Plugins.Handler
+        ''' hands both lists to them); Plugins holds what plug-ins add.
+        ''' </summary>
+        Friend Shared Main As New List(Of Ixmetec.General.Logging.LogItem)
+        Friend Shared Plugins As New List(Of Ixmetec.General.Logging.LogItem)
 
 
 #Region "User Log Methods"
@@ -30,6 +36,10 @@ Namespace Common
 
             Dim item As New Ixmetec.Types.LogItem With {.Type = type, .Text = text}
             Log.Add(item)
+            ' Kinds the shared type lacks (Question, Tip) are kept as Information.
+            Dim sharedType As Ixmetec.General.Logging.LogType
+            If Not [Enum].TryParse(type.ToString, sharedType) Then sharedType = Ixmetec.General.Logging.LogType.Information
+            Main.Add(New Ixmetec.General.Logging.LogItem With {.Type = sharedType, .Text = text})
 
             If Forms.Log IsNot Nothing Then
                 ' If we have a Log form, also add it to the listview. If we
@@ -51,6 +61,7 @@ Namespace Common
         ''' </summary>
         Friend Shared Sub Clear()
             Log.Clear()
+            Main.Clear()
         End Sub
 
         ''' <summary>

@@ -12,6 +12,12 @@ Namespace Common
         End Property
 
         Friend Shared Main As New Ixmetec.Types.Settings
+        ''' <summary>
+        ''' The shared settings that the modules edit (SettingsUser.xml, SettingsSystem.xml). Inside
+        ''' this class System names this field, so framework types are written Global.System here.
+        ''' </summary>
+        Friend Shared User As New Global.Ixmetec.Settings.User
+        Friend Shared System As New Global.Ixmetec.Settings.System
 
 #Region "Settings Management Methods"
         Friend Shared Sub Load()
@@ -20,6 +26,8 @@ Namespace Common
             If Main.StartMinimised AndAlso Main.ShowTrayIcon = False Then Main.ShowTrayIcon = False
             ' Forced on at every load, whatever the saved file holds.
             Main.AutoDownloadOnViewNextNewComic = True
+            User = Global.Ixmetec.Settings.User.Load(Locations.File.SettingsUser)
+            System = Global.Ixmetec.Settings.System.Load(Locations.File.SettingsSystem)
         End Sub
 
         Friend Shared Sub Save()
@@ -40,6 +48,8 @@ Namespace Common
             ' the form keeps its own size and position.
             If Main.MainWindow.Width > 0 OrElse Main.MainWindow.Height > 0 Then
 
+                ' The saved place wins over the window's own start position.
+                Forms.Main.StartPosition = FormStartPosition.Manual
                 Forms.Main.Location = New Point(Main.MainWindow.Left, Main.MainWindow.Top)
                 Forms.Main.Size = New Size(Main.MainWindow.Width, Main.MainWindow.Height)
 
@@ -78,7 +88,7 @@ Namespace Common
             End If
 
             If Not Main.ArchiveComics = Enumeration.ArchiveComicsType.None Then
-                If Helpers.Path.IsWritable(Main.ArchivePath, System.Windows.Forms.Application.ProductName) = False Then
+                If Helpers.Path.IsWritable(Main.ArchivePath, Global.System.Windows.Forms.Application.ProductName) = False Then
                     Windows.Forms.MessageBox.Show("The comic archive path below is not writable (or it simply may not exist). Comic archiving has been disabled until a new path is chosen in Settings." & vbNewLine & vbNewLine & _
                                                   "    Path: " & Main.ArchivePath, "Archive Comics", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
                     ' Only the in-memory setting changes here. It is written to disk on the next
@@ -126,9 +136,9 @@ Namespace Common
             ' apart.
             If Environment.OSVersion.Platform <> PlatformID.Unix Then Return
 
-            Dim os As New System.Diagnostics.ProcessStartInfo("uname", "-a") With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardOutput = True}
+            Dim os As New Global.System.Diagnostics.ProcessStartInfo("uname", "-a") With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardOutput = True}
             Try
-                Dim process As System.Diagnostics.Process = System.Diagnostics.Process.Start(os)
+                Dim process As Global.System.Diagnostics.Process = Global.System.Diagnostics.Process.Start(os)
                 process.WaitForExit()
                 Dim kernel As String = process.StandardOutput.ReadToEnd
                 ' Any kernel name other than Darwin counts as Linux.

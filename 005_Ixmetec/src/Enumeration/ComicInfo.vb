@@ -74,6 +74,7 @@ Namespace Enumeration
 		Question = 1
 		Warning = 2
 		Fatal = 3
+		Tip = 4
 		''' <summary>
 		''' Debug is set apart at 9, leaving room for more severities below it without moving it.
 		''' </summary>

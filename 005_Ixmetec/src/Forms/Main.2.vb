@@ -7,8 +7,6 @@ Partial Friend Class Main
 
 #Region "Properties"
 
-    Private Property Title As String
-    Friend Property IsStartingUp As Boolean
     Private Property UserFired As Boolean
     Private Property DoHideOnShow As Boolean
     Friend Property UserIsRenamingComic As Boolean
@@ -28,11 +26,11 @@ Partial Friend Class Main
 
         picWelcome_CheckingForUpdate.Image = imlImages.Images("Checking")
         picWelcome_NewDownloaded.Image = imlImages.Images("UpdatedDownloaded")
-        picWelcome_UpdateError.Image = imlImages.Images("Failed")
+        picWelcome_UpdateError.Image = imlImages.Images("Fail")
         mnuComics_DownloadAllUnread.Image = imlImages.Images("Updated")
 
-        Settings.DetectOs()
-        If Not (Settings.OsPlatform = OsPlatform.MacOSX) Then
+        [Common].Settings.DetectOs()
+        If Not ([Common].Settings.OsPlatform = OsPlatform.MacOSX) Then
             ' Create systray but will not show it till user want it
             Gui.SystrayIcon = Icon.FromHandle(My.Resources.film.GetHicon)
             Gui.SystrayIconNew =
@@ -46,7 +44,7 @@ Partial Friend Class Main
         End If
 
         ' Only Windows XP reports an OS version starting with "5.1.".
-        If (Settings.OsPlatform = OsPlatform.Windows) AndAlso My.Computer.Info.OSVersion.StartsWith("5.1.") Then
+        If ([Common].Settings.OsPlatform = OsPlatform.Windows) AndAlso My.Computer.Info.OSVersion.StartsWith("5.1.") Then
             ' Fix the menu item boxes with XP default theme. It is a known BUG in .Net.
             ToolStripManager.RenderMode = ToolStripManagerRenderMode.System
         End If
@@ -76,10 +74,10 @@ Partial Friend Class Main
         Gui.SetComicImage(Nothing)
 
         ' Load the users settings
-        Settings.Load()
+        [Common].Settings.Load()
 
         ' Apply users settings
-        Settings.Apply()
+        [Common].Settings.Apply()
 
         ' ... Prepare the GUI with the correct size and positioning
         Gui.StatusBarMaxTopPosition = graDownload.Top
@@ -90,6 +88,7 @@ Partial Friend Class Main
         Gui.StatusBarMaxBottomPosition = graDownload.Top
 
         ' Is there a new Comics.xml to be used from Ixmetec directory?
+        Startup.StartupSplashStatus("Loading comics")
         Comic.Service.Load()
 
         ' Runs after the Comics service has loaded.
@@ -98,29 +97,29 @@ Partial Friend Class Main
                         "New comics database found within the Ixmetec directory. Existing Comics.xml has been upgraded.")
         End If
 
-        If Settings.Main.EnableUnsafeHeaderParsing Then
+        If [Common].Settings.Main.EnableUnsafeHeaderParsing Then
             Comic.Service.EnableUnsafeHeaderParsing()
         End If
 
         ' Are we opening the archive browser at startup?
-        If Settings.Main.ArchiveBrowserOpen Then mnuArchiveBrowser.PerformClick()
+        If [Common].Settings.Main.ArchiveBrowserOpen Then mnuArchiveBrowser.PerformClick()
 
         ' Minimise on startup or tray or optionally
         Dim commandline As String = Environment.CommandLine
         ' No tray icon exists on MacOSX, so neither minimising to the tray nor restoring the
         ' maximised state is applied there.
-        If Not Settings.OsPlatform = OsPlatform.MacOSX Then
+        If Not [Common].Settings.OsPlatform = OsPlatform.MacOSX Then
             ' The command line switch minimises regardless of settings. The saved option needs the
             ' tray icon enabled, otherwise the hidden window would have no way back.
             If (commandline.ToLower().Contains("-minimise") Or commandline.ToLower().Contains("-minimize")) Or
-                (Settings.Main.StartMinimised AndAlso Settings.Main.ShowTrayIcon) Then
+                ([Common].Settings.Main.StartMinimised AndAlso [Common].Settings.Main.ShowTrayIcon) Then
                 WindowState = FormWindowState.Minimized
                 Hide()
                 ' The archive browser may already have been opened just above from the saved
                 ' setting, so it is hidden along with the main window.
                 If Common.Forms.ArchiveBrowser IsNot Nothing Then Common.Forms.ArchiveBrowser.Hide()
                 tmrMinimiseOnStartup.Enabled = True
-            ElseIf Settings.Main.Maximised Then
+            ElseIf [Common].Settings.Main.Maximised Then
                 WindowState = FormWindowState.Maximized
             End If
         End If
@@ -135,11 +134,17 @@ Partial Friend Class Main
         End If
 
         ' Only need to set this if they want updates get checked.
-        If Settings.Main.CheckForApplicationUpdate Or Settings.Main.CheckForNewComics Then
+        If ([Common].Settings.Main.CheckForApplicationUpdate Or [Common].Settings.Main.CheckForNewComics) AndAlso Not Startup.NoStartupUpdateChecks Then
             ' The startup check timer is only enabled when at least one of the two update checks
             ' is turned on.
             tmrStartupUpdateChecks.Enabled = True
         End If
+
+        ' Plug-ins are given the loaded window, then the splash makes way for it.
+        Startup.StartupSplashStatus("Loading plug-ins")
+        Plugins.Handler.DoSetup()
+        Plugins.Handler.InitialiseStandardPlugins()
+        If Common.Forms.Splash IsNot Nothing Then Common.Forms.Splash.Close()
 
         ' Cleared last, after the category selection and timers have been set up.
         IsStartingUp = False
@@ -161,7 +166,7 @@ Partial Friend Class Main
 
         ' Location and size are only meaningful as restore bounds in the Normal state. A minimised
         ' form reports off-screen coordinates, so the last normal bounds are kept instead.
-        If WindowState = FormWindowState.Normal Then Settings.Main.MainWindow = New Rectangle(Location.X,
+        If WindowState = FormWindowState.Normal Then [Common].Settings.Main.MainWindow = New Rectangle(Location.X,
                                                                                               Location.Y, Width,
                                                                                               Height)
         ' Update timers are stopped before settings are saved and the Comics service is disposed.
@@ -170,10 +175,14 @@ Partial Friend Class Main
 
         ' Stored separately from the window bounds so the next start can maximise the window at
         ' the Maximised check in the load handler.
-        Settings.Main.Maximised = (WindowState = FormWindowState.Maximized)
+        [Common].Settings.Main.Maximised = (WindowState = FormWindowState.Maximized)
+
+        ' Shutdown plug-ins run, then every plug-in is disposed.
+        Plugins.Handler.InitialiseShutdownPlugins()
+        Plugins.Handler.DisposePlugins()
 
         ' Save user Settings
-        Settings.Save()
+        [Common].Settings.Save()
 
         ' Save versions
         Comic.Service.SaveVersions()
@@ -186,7 +195,7 @@ Partial Friend Class Main
 
         ' The tray icon is only created when the platform is not MacOSX, so it must only be
         ' disposed under the same condition.
-        If Not Settings.OsPlatform = OsPlatform.MacOSX Then Systray.Dispose()
+        If Not [Common].Settings.OsPlatform = OsPlatform.MacOSX Then Systray.Dispose()
 
         Common.Forms.Main = Nothing
     End Sub

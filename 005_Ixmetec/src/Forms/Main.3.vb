@@ -33,29 +33,29 @@ Namespace Forms
             ' as is.
             Select Case ImageComboItem.Text.ToLower
                 Case "all comics"
-                    cat = ComicsCategory.All
+                    cat = ComicsCategory.AllComics
                 Case "default comics"
-                    cat = ComicsCategory.Default_
+                    cat = ComicsCategory.DefaultComics
                 Case "my comics"
-                    cat = ComicsCategory.Custom
+                    cat = ComicsCategory.MyComics
                 Case "my favourite comics", "my favorite comics"
-                    cat = ComicsCategory.Favourite
+                    cat = ComicsCategory.MyFavouriteComics
                 Case "imported comics"
-                    cat = ComicsCategory.Imported
+                    cat = ComicsCategory.VirtualComics
                 Case "editor's picks"
-                    cat = ComicsCategory.EditorsPicks
+                    cat = ComicsCategory.EditorPicks
                 Case "everyone comics"
-                    cat = ComicsCategory.Everyone
+                    cat = ComicsCategory.RatingEveryone
                 Case "teen comics"
-                    cat = ComicsCategory.Teen
+                    cat = ComicsCategory.RatingTeen
                 Case "adult comics"
-                    cat = ComicsCategory.Adult
+                    cat = ComicsCategory.RatingAdult
             End Select
 
             ' The current category is set before it is saved and before the list is rebuilt for
             ' it.
             Comics.Comic.CurrentCategory = CType(cat, ComicsCategory)
-            Settings.Main.LastSelectedCategory = CInt(Comics.Comic.CurrentCategory)
+            [Common].Settings.Main.LastSelectedCategory = CInt(Comics.Comic.CurrentCategory)
             DisplayComics(CType(cat, ComicsCategory))
         End Sub
 
@@ -288,7 +288,7 @@ Namespace Forms
                     ' only when the tray icon is shown, and does nothing else.
                     If Gui.IsFullscreen Then
                         mnuTools_FullScreen.PerformClick()
-                    ElseIf Settings.Main.ShowTrayIcon Then
+                    ElseIf [Common].Settings.Main.ShowTrayIcon Then
                         PerformKeyboardAction(Keys.Escape)
                     End If
 
@@ -316,6 +316,8 @@ Namespace Forms
                 Case Else
                     ' Resend to our hot key event
                     PerformKeyboardAction(e.KeyCode)
+                    ' The user's own shortcuts (SettingsUser.xml) for keys with no meaning above.
+                    [Common].Keyboard.HandleInput(e)
 
             End Select
         End Sub
@@ -386,6 +388,17 @@ Namespace Forms
 
 #Region " Main - Edit "
 
+        ''' <summary>
+        ''' Pressing the left button on the picture starts a drag: MouseMove scrolls the panel by
+        ''' the distance from this point until MouseUp.
+        ''' </summary>
+        Private Sub picComic_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles picComic.MouseDown
+            If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
+            IsMouseDown = True
+            MouseStartPoint = e.Location
+            SetMouseCursor()
+        End Sub
+
         Private Sub picComic_MouseMove(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles picComic.MouseMove
             If IsMouseDown Then
                 ' Same sign rule as the wheel handler: subtracting the negative current offset
@@ -403,7 +416,7 @@ Namespace Forms
         Private Sub SplitContainer_SplitterMoved(sender As System.Object, e As System.Windows.Forms.SplitterEventArgs) Handles SplitContainer.SplitterMoved
             ' The splitter position is saved as it moves, then the splash and image are laid out
             ' again for the new width.
-            Settings.Main.SplitterX = e.SplitX
+            [Common].Settings.Main.SplitterX = e.SplitX
             RepositionSplash()
             Gui.SetImagePosition()
         End Sub

@@ -11,7 +11,7 @@ Namespace Helpers
 		Friend Shared Function ValidateFileName(fileName As String) As String
 			If fileName Is Nothing Then Return Nothing
 			If fileName.Length = 0 Then Return ""
-			Dim c() As Char = Path.GetInvalidFileNameChars
+			Dim c() As Char = System.IO.Path.GetInvalidFileNameChars
 			Dim sNewFilename As String = fileName
 			For Each cInvalid As Char In c
 				If sNewFilename.IndexOf(cInvalid) <> -1 Then
@@ -114,7 +114,7 @@ Namespace Helpers
 			Try
 				' Directory.Move only works within one volume, so roots are compared
 				' case-insensitively. For example, "c:\" and "C:\" count as the same drive.
-				If Path.GetPathRoot(sourcePath.ToLower) = Path.GetPathRoot(destinationPath.ToLower) Then
+				If System.IO.Path.GetPathRoot(sourcePath.ToLower) = System.IO.Path.GetPathRoot(destinationPath.ToLower) Then
 					Directory.Move(sourcePath, destinationPath)
 				Else
 					' Across volumes the folder is copied and then the source deleted. If the copy

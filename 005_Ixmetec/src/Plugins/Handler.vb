@@ -23,9 +23,9 @@ Friend Class Handler
         Services.Locations.Paths.Ixmetec = Common.Locations.Path.Application
         Services.Locations.Paths.Settings = Common.Locations.Path.ApplicationData
 
-        Services.Gui.ComicsCategory = Common.Forms.Main.cboCategory.SelectedItemEx
+        Services.Gui.ComicsCategory = Common.Forms.Main.cboCategory.SelectedItem
         Services.Gui.ComicsList = Common.Forms.Main.lvwComics
-        Services.Gui.ComicStripViewer = Common.Forms.Main.zpbComic
+        Services.Gui.ComicStripViewer = Common.Forms.Main.picComic
         Services.Gui.MainForm = Common.Forms.Main
         Services.Gui.Menu = Common.Forms.Main.MenuStrip
 
@@ -43,7 +43,7 @@ Friend Class Handler
         Dim status As String
         Dim result As Integer
         Dim entryType As General.Logging.LogType
-        ' Only Standard plugins start here; OnShutdown plugins start in InitialiseShutdownPlugins.
+        ' Only Standard plugins start here; Shutdown plugins start in InitialiseShutdownPlugins.
         For Each plugin In Core.List
             If (plugin.IPlugin.Information.Plugin.Type = PluginCore.PluginType.Standard) Then
                 ' Every result, including failure, is logged at Debug level.
@@ -52,8 +52,8 @@ Friend Class Handler
                 ' and are logged with their number.
                 result = CInt(plugin.IPlugin.Initialize(Services))
                 Select Case result
-                    Case PluginCore.PluginInitResult.Succeeded : status = "Plugin initialised."
-                    Case PluginCore.PluginInitResult.Failed : status = "Plugin failed to initialise."
+                    Case PluginCore.InitialiseResult.Successful : status = "Plugin initialised."
+                    Case PluginCore.InitialiseResult.Failed : status = "Plugin failed to initialise."
                     Case Else : status = "Plugin returned unknown initialisation result: " + result.ToString() & "."
                 End Select
                 Services.Logging.AddEntry(entryType, plugin.IPlugin.Information.Plugin.Name, status)
@@ -65,7 +65,7 @@ Friend Class Handler
         ' Initialise all shutdown plugins
         For Each plugin In Core.List
             ' The result of initialising a shutdown plugin is not checked or logged.
-            If plugin.IPlugin.Information.Plugin.Type = PluginCore.PluginType.OnShutdown Then plugin.IPlugin.Initialize(Services)
+            If plugin.IPlugin.Information.Plugin.Type = PluginCore.PluginType.Shutdown Then plugin.IPlugin.Initialize(Services)
         Next
     End Sub
 
