@@ -2,15 +2,7 @@ Imports Ixmetec
 
 Public Class StartTests
 
-    Private ReadOnly home As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "IxmetecStart" & Guid.NewGuid.ToString("N"))).FullName
-
-    ''' <summary>
-    ''' The per-user folder is set here, before the test method is compiled: Mono fills the
-    ''' program's shared locations as soon as a method that reads them is.
-    ''' </summary>
-    Public Sub New()
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", home)
-    End Sub
+    Private ReadOnly home As String = TestHome.Folder
 
     ''' <summary>
     ''' The start path of Startup.Main without the splash: settings load, the main window loads
@@ -18,8 +10,7 @@ Public Class StartTests
     ''' </summary>
     <Fact>
     Public Sub MainWindowListsTheSavedCategoryAndClosingSaves()
-        Dim data As String = Path.Combine(home, "Comical")
-        Directory.CreateDirectory(data)
+        Dim data As String = TestHome.Data
         ' The default database shipped beside the program, and the user's own two comics.
         Common.Locations.File.ComicsOriginal = Path.Combine(home, "Comics.xml")
         File.WriteAllText(Common.Locations.File.ComicsOriginal, "<Comics Name=""Test"" Version=""1""><Definitions><Definition Name=""Default One"" LatestComicUrl=""http://127.0.0.1:9/"" ComicImage=""png"" Rating=""Everyone"" /></Definitions></Comics>")
