@@ -1,6 +1,3 @@
-Imports System.IO
-Imports System.Reflection
-
 ''' <summary>
 ''' Finds the plugins (Plugin.*.dll) in one folder.
 ''' </summary>

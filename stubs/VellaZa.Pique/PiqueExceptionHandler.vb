@@ -1,9 +1,6 @@
 ' Stand-in for the maker's crash reporter (VellaZa.Pique), which no registry serves: sends a
 ' report of an unhandled exception (product, version, exception text) as a form POST to the
 ' address it was given, then tells the user. A report that cannot be sent is dropped.
-Imports System.Collections.Specialized
-Imports System.Net
-Imports System.Threading
 
 Public Class PiqueExceptionHandler
 

@@ -1,5 +1,4 @@
 ' Stand-in for the web servers that the code names: the command line that runs it until Ctrl+C.
-Imports System.Threading
 
 Module Program
 

@@ -5,12 +5,6 @@
 ' a folder). POST is kept (in Received, and appended to rootFolder/<host>/<path>.posted) and
 ' answered by the file rootFolder/<host>/<path> when there is one, else from the fields sent,
 ' in the form its caller reads.
-Imports System.Collections.Specialized
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Text
-Imports System.Threading
-Imports System.Web
 
 Public Class Server
 

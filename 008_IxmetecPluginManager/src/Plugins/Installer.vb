@@ -1,5 +1,3 @@
-Imports System.IO
-
 Namespace Plugins
 Friend Class Installer
 
