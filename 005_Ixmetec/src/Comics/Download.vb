@@ -153,6 +153,7 @@ Namespace Comics
                             Common.Gui.SplashText("Catch-Up Complete", "You have caught up with any previous missing comics.||Please note that this only downloads any missing comics until it finds a comic you already have.||Use Download Entire Back Catalogue instead to download ALL previous missing comics.", Enumeration.SplashTextType.Success)
                             Update.CatchingUpExistsCount = 0
                             Update.IsCatchingUp = False
+                            Common.Gui.EnableComboBox(Common.Forms.Main.cboCategory, True)
                             catchUpComplete = True
                         End If
                     End If

@@ -57,6 +57,7 @@ Namespace Comics
                 Helpers.Update.UpdatedComics = 0
                 Common.Gui.EnableComboBox(Common.Forms.Main.cboCategory, False)
                 Common.Gui.EnableMenuItem(Common.Forms.Main.mnuComics_CheckForUpdates, False)
+                Common.Gui.EnableMenuItem(Common.Forms.Main.mnuComics_ForceStopUpdateCheck, True)
                 Common.Gui.EnableMenuItem(Common.Forms.Main.mnuComics_Definitions_Reload, False)
                 Common.Gui.EnableMenuItem(Common.Forms.Main.mnuHelp_CheckForApplicationUpdates, False)
                 Common.Gui.EnableMenuItem(Common.Forms.Main.ctxComics_CheckForUpdate, False)

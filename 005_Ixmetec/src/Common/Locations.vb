@@ -55,10 +55,6 @@ Namespace Common
             Friend Const Donation As String = "http://www.makersite.example/donate.php"
             Friend Const Ixmetec As String = "http://software.makersite.example/?id=ixmetec"
             Friend Const Database As String = "http://software.makersite.example/downloads/updates/Comical/Comics.7z"
-            ''' <summary>
-            ''' A text file holding the latest program version, e.g. 3.2.0.0.
-            ''' </summary>
-            Friend Const Version As String = "http://software.makersite.example/downloads/updates/Comical/Version.txt"
             Friend Const Twitter As String = "http://twitter.com/example_user"
             Friend Const Forum As String = "http://software.makersite.example/?id=ixmetec&view=forum"
             Friend Const Wiki As String = "http://software.makersite.example/?id=ixmetec&view=wiki"

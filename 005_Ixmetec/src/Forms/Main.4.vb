@@ -43,8 +43,6 @@ Partial Friend Class Main
 			c.Add(i)
 		Next
 
-		' The flag is set before the check starts, which then reads it.
-		Comics.Update.IsAutoComicUpdateCheck = True
 		Comics.Update.CheckForComicUpdates(c)
 	End Sub
 

@@ -563,6 +563,7 @@ Partial Class Main
             ' Every early exit clears IsCatchingUp. Otherwise the scheduled download tick would
             ' keep skipping.
             Comics.Update.IsCatchingUp = False
+            [Common].Gui.EnableComboBox(cboCategory, True)
             Exit Sub
         End If
 
@@ -573,6 +574,7 @@ Partial Class Main
             System.Media.SystemSounds.Exclamation.Play()
             If Comics.ArchiveBrowser.IsDownloadingWebArchive Then Comics.ArchiveBrowser.StopAutomatedPreviousComicDownload()
             Comics.Update.IsCatchingUp = False
+            [Common].Gui.EnableComboBox(cboCategory, True)
             Exit Sub
         End If
 

@@ -308,6 +308,7 @@ Partial Class Main
         Me.mnuComics_CheckForUpdates.Name = "mnuComics_CheckForUpdates"
         Me.mnuComics_CheckForUpdates.Text = "&Check for Updates"
         Me.mnuComics_ForceStopUpdateCheck.Image = Global.Ixmetec.My.Resources.Resources.sign_stop
+        Me.mnuComics_ForceStopUpdateCheck.Enabled = False
         Me.mnuComics_ForceStopUpdateCheck.Name = "mnuComics_ForceStopUpdateCheck"
         Me.mnuComics_ForceStopUpdateCheck.Text = "&Force Stop Update Check"
         Me.mnuComics_DownloadAllUnread.Name = "mnuComics_DownloadAllUnread"

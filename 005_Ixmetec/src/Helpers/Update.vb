@@ -4,7 +4,8 @@ Namespace Helpers
 
     ''' <summary>
     ''' The count and list lookup of a comic update check, and the check of the maker's site for a
-    ''' newer program (Version.txt) or comics database (Comics.7z holding Comics.xml).
+    ''' newer program (named on the program's page as the title bar names it, "Ixmetec v3.10") or
+    ''' comics database (Comics.7z holding Comics.xml).
     ''' </summary>
     Friend Class Update
 
@@ -36,8 +37,9 @@ Namespace Helpers
             Common.Forms.Main.Cursor = Cursors.WaitCursor
             Try
                 Using client As New System.Net.WebClient
-                    Dim latest As New System.Version(client.DownloadString(Common.Locations.Web.Version).Trim)
-                    If latest > New System.Version(Application.ProductVersion) Then
+                    Dim release As System.Text.RegularExpressions.Match = System.Text.RegularExpressions.Regex.Match(client.DownloadString(Common.Locations.Web.Ixmetec), Application.ProductName & " v(\d+(\.\d+)+)")
+                    Dim latest As System.Version = If(release.Success, New System.Version(release.Groups(1).Value), Nothing)
+                    If latest IsNot Nothing AndAlso latest > New System.Version(Application.ProductVersion) Then
                         found = True
                         Common.Logging.Add(Enumeration.LogType.Information, "Ixmetec v" & latest.ToString & " is available.")
                         If MessageBox.Show("A new version of Ixmetec is available." & vbNewLine & vbNewLine & "    Your version: " & Application.ProductVersion & vbNewLine & "    Latest version: " & latest.ToString & vbNewLine & vbNewLine & "Would you like to visit the Ixmetec website to download it?", "Application Update", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
