@@ -176,7 +176,7 @@ Public Class WebComicTests
 
 		Assert.Equal({"Report Comics", "Result"}, Answering(Sub() main.ctxComics_Report_NotWorking.PerformClick(), DialogResult.Yes, DialogResult.OK))
 		Dim post = server.Received.Single()
-		Assert.Equal("services.report-host.example/ixmetec/submitreport.php", post.Host & post.Path)
+		Assert.Equal(Common.Locations.Web.ReportComic, "http://" & post.Host & post.Path)
 		Assert.Equal({"Beta Strip", "NotWorking"}, {post.Fields("comics"), post.Fields("reason")})
 	End Sub
 

@@ -393,7 +393,7 @@ Namespace Comics
 			Application.DoEvents()
 
 			Try
-				Dim result As String = Helpers.Http.SendRequest("http://services.report-host.example/ixmetec/submitreport.php", data, Application.ProductName)
+				Dim result As String = Helpers.Http.SendRequest(Common.Locations.Web.ReportComic, data, Application.ProductName)
 				If result Is Nothing Then
 					result = "Could not connect to server. Please try again later."
 				Else
