@@ -12,7 +12,8 @@ Friend Class Database
     End Property
 
     Private Sub Database_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If Comic.Service.Database Is Nothing Then
+        ' A failed load leaves the service's database empty rather than Nothing.
+        If Comic.Service.Database Is Nothing OrElse Comic.Service.Database.Definitions.Count = 0 Then
             Me.labInformation.Text = "    A comics database has not been loaded. This happens if Ixmetec hasn't been installed correctly, or the Comics.xml database file is missing from Ixmetec's application data directory. Use the link at the bottom of the About window to go to the application data directory to confirm if it is missing." & Environment.NewLine + vbNewLine + _
                                      "    You can press the F7 key once you have closed this Database Information window (click once on it) to make Ixmetec download the latest available database."
             Me.labInformation.Height = GetTextHeight(Me.labInformation.Text, Me.labInformation.Font, Me.labInformation.Width)
@@ -49,6 +50,8 @@ Friend Class Database
     End Sub
 
     Private Sub Database_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LostFocus
+        ' Under Mono, closing destroys the window, which raises LostFocus again while it is disposed.
+        If Disposing Then Exit Sub
         Me.Close()
     End Sub
 

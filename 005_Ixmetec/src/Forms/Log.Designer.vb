@@ -66,6 +66,7 @@ Partial Class Log
         Me.imlImages.Images.SetKeyName(4, "Log")
         Me.imlImages.Images.SetKeyName(5, "Developers")
         Me.imlImages.Images.SetKeyName(6, "Debug")
+        Me.imlImages.Images.SetKeyName(7, "Tip")
         '
         'lnkCopyToClipboard
         '

@@ -214,7 +214,7 @@ Partial Friend Class Main
 		' collapses the list panel and hides the title; leaving shows them again. Moving the flip
 		' above this would invert both.
 		SplitContainer.Panel1Collapsed = Not Common.Gui.IsFullscreen
-		mnuComicTitle.Visible = Not Common.Gui.IsFullscreen
+		mnuComicTitle.Visible = Common.Gui.IsFullscreen
 
 		' The flag is flipped only after every branch and the panel state above have read the old
 		' value.

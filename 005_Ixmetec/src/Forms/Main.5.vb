@@ -141,6 +141,8 @@ Partial Class Main
             If picComic.Image IsNot Nothing Then picComic.BringToFront()
 
             editor.Dispose()
+            ' Cleared as Help > Documentation does, so the next press shows it again.
+            txtDocumentation = Nothing
         End If
     End Sub
 
