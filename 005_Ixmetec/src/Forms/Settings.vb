@@ -139,7 +139,11 @@ Namespace Forms
                 If Helpers.IO.DeleteFile(Locations.File.Settings, True) Then
                     ' Set only when the delete succeeds. On failure nothing restarts.
                     SettingsReset = True      ' Set this boolean to tell the OK button not to save the settings again.
-                    Application.Restart()
+                    ' Closing the main window saves the settings it holds: make them the defaults.
+                    Common.Settings.Main = New Types.Settings
+                    ' Restarted once this window has closed (an exit from within it leaves Mono running).
+                    Me.Close()
+                    Common.Forms.Main.BeginInvoke(New MethodInvoker(AddressOf Application.Restart))
                 Else
                     MessageBox.Show("There was an error deleting the settings file.", "Reset to Defaults", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
