@@ -264,6 +264,8 @@ Namespace Comics
                     If fi IsNot Nothing Then
                         date1 = date1.Subtract(ts)
                         fi.CreationTime = date1
+                        ' Mono keeps no creation time on Linux and reads it from the write time.
+                        fi.LastWriteTime = date1
                         fi = Nothing
                     End If
                 End If

@@ -227,6 +227,7 @@ Partial Class ArchiveBrowser
         Me.lvwComics.GridLines = True
         Me.lvwComics.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.None
         Me.lvwComics.HideSelection = False
+        Me.lvwComics.LabelEdit = True
         Me.lvwComics.Location = New System.Drawing.Point(0, 25)
         Me.lvwComics.MultiSelect = False
         Me.lvwComics.Name = "lvwComics"
