@@ -554,8 +554,10 @@ Namespace Common
                 Exit Sub
             End If
 
-            ' The image passed in is rotated in place. Repositioning follows because a quarter
-            ' turn swaps width and height.
+            ' A copy of the image passed in is rotated: under Mono, libgdiplus leaves a picture
+            ' that has been drawn unflipped. Repositioning follows because a quarter turn swaps
+            ' width and height.
+            [image] = CType([image].Clone(), Image)
             [image].RotateFlip(rotateFlip)
             Forms.Main.picComic.Image = [image]
 
