@@ -205,6 +205,7 @@ Public Class ArchiveTests
         ' Later tests would list folders and links left in the archive as comics.
         Directory.Delete(archive, True)
         File.Delete(Path.Combine(TestHome.Data, "ComicVersions.xml"))
+        Startup.NoStartupUpdateChecks = False
     End Sub
 
 End Class
