@@ -1,5 +1,3 @@
-Imports System.Runtime.InteropServices
-
 Namespace Helpers
 
     Partial Friend Class General
