@@ -102,6 +102,7 @@ Public Class ShellTests
 
     <Fact>
     Public Sub LogWindowShowsEachEntryWithItsIconAndSavesTheLog()
+        OpenMain()
         Common.Logging.Clear()
         Common.Logging.Add(Enumeration.LogType.Tip, "A tip.")
         Common.Logging.Add()
@@ -110,6 +111,14 @@ Public Class ShellTests
         Dim shown = Common.Forms.Log.lvwLog.Items.Cast(Of ListViewItem).Where(Function(i) i.Text.Length > 0).ToList()
         Assert.Equal(2, shown.Count)
         Assert.All(shown, Sub(i) Assert.True(Common.Forms.Log.imlImages.Images.ContainsKey(i.ImageKey), i.ImageKey))
+
+        ' The comic library's Started begins a fresh developer trace, named and detailed by its definition.
+        Common.Forms.Log.tabMain.SelectedTab = Common.Forms.Log.tabMain_Developers
+        Comics.Comic.Service.RaiseEvent_DeveloperLog(VellaZa.Libraries.Comic.DevelopersLogType.RedirectUrls, New List(Of String))
+        Comics.Comic.Service.RaiseEvent_DeveloperLog(VellaZa.Libraries.Comic.DevelopersLogType.Started, Comics.Comic.Service.Database.Definitions(0))
+        Assert.Equal("Default One", Common.Forms.Log.labDevelopers_ComicDefinition.Text)
+        Assert.Equal({"Started"}, Common.Forms.Log.lvwDevelopers_Methods.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+        Assert.StartsWith("Name: Default One", Common.Forms.Log.tvwDevelopers_Details.Nodes(0).Text)
         Common.Forms.ShowLog()
         Assert.Null(Common.Forms.Log)
 

@@ -155,16 +155,16 @@ Namespace Common
 
             Dim stale As Boolean = Common.Logging.AddDeveloperLogItem(method, data)
             If stale = False Then DisplayDevelopersLog(Forms.Log.lvwDevelopers_Methods, Forms.Log.tvwDevelopers_Details)
-            ' For GetDefinition, data must be a Definition, or CType throws.
-            If method = DevelopersLogType.GetDefinition Then
+            ' For GetDefinition and Started, data must be a Definition, or CType throws.
+            If method = DevelopersLogType.GetDefinition OrElse method = DevelopersLogType.Started Then
                 Dim comicDefinition As Definition = CType(data, Definition)
                 Forms.Log.labDevelopers_ComicDefinition.Text = comicDefinition.Name
             End If
         End Sub
 
         Private Shared Function AddDeveloperLogItem(ByVal method As DevelopersLogType, ByVal data As Object) As Boolean
-            ' A GetDefinition call starts a new trace, so earlier entries are dropped first.
-            If method = DevelopersLogType.GetDefinition Then Common.Logging.DevelopersLog.Clear()
+            ' A GetDefinition or Started call starts a new trace, so earlier entries are dropped first.
+            If method = DevelopersLogType.GetDefinition OrElse method = DevelopersLogType.Started Then Common.Logging.DevelopersLog.Clear()
             DevelopersLog.Add(New Types.DeveloperLogItem(method, data))
         End Function
 #End Region

@@ -98,8 +98,8 @@ Friend Class Log
         Dim logItem As Types.DeveloperLogItem = DirectCast(lvwDevelopers_Methods.SelectedItems(0).Tag, Types.DeveloperLogItem)
         With logItem
             Select Case .Method
-                Case DevelopersLogType.AddDefinition
-                    ' For AddDefinition, Data must be a Definition.
+                Case DevelopersLogType.AddDefinition, DevelopersLogType.Started
+                    ' For AddDefinition and Started, Data must be a Definition.
                     With DirectCast(.Data, Definition)
                         tvwDevelopers_Details.Nodes.Add("Name: " & .Name & " (" & .NameOsFriendly & ")")
                         tvwDevelopers_Details.Nodes.Add("Genre: " & CInt(.Genre))
@@ -160,7 +160,7 @@ Friend Class Log
                     End With
                 Case DevelopersLogType.ComicDefinitions
                     If DirectCast(.Data, Collections.Generic.List(Of String)).Count > 0 Then tvwDevelopers_Details.Nodes.Add(DirectCast(.Data, String)) Else tvwDevelopers_Details.Nodes.Clear()
-                Case DevelopersLogType.DownloadFile
+                Case DevelopersLogType.DownloadFile, DevelopersLogType.RedirectUrl, DevelopersLogType.RedirectUrls, DevelopersLogType.RedirectUrlsMatches
                     ' Entries are numbered from 1, as "[1]: ...".
                     Dim n As Integer = 1
                     For Each item As String In DirectCast(.Data, Collections.Generic.List(Of String))
@@ -170,11 +170,11 @@ Friend Class Log
                 ' In Visual Basic an empty Case does nothing. It does not share the body of the
                 ' Case below it.
                 Case DevelopersLogType.GetImageUrlsData
-                Case DevelopersLogType.GetProvidersListWithXMLNode
+                Case DevelopersLogType.GetProvidersListWithXMLNode, DevelopersLogType.RedirectUrlMatch, DevelopersLogType.RedirectUrlsMatch
                     tvwDevelopers_Details.Nodes.Add(DirectCast(.Data, String))
                 ' This is an empty Case, so this method adds no nodes for it.
                 Case DevelopersLogType.NavigationalDebug
-                Case DevelopersLogType.ParseImageUrls
+                Case DevelopersLogType.ParseImageUrls, DevelopersLogType.ImageFiles, DevelopersLogType.ImageFilesMatches
                     Dim p As Integer = 1
                     For Each imageItem As Definition.ComicItem In DirectCast(.Data, Collections.Generic.List(Of Definition.ComicItem))
                         ' The "[p] " prefix is the part the preview handler strips up to "]".
@@ -185,7 +185,7 @@ Friend Class Log
                     Next
                 ' This is an empty Case, so the tree stays cleared for it.
                 Case DevelopersLogType.ComicDefinitionsAreNull
-                Case DevelopersLogType.RunScript
+                Case DevelopersLogType.RunScript, DevelopersLogType.ImageFilesMatch
                     Dim scriptItem As Definition.ComicItem = DirectCast(.Data, Definition.ComicItem)
                     If scriptItem IsNot Nothing Then
                         ' The node text is the bare image URL so that Preview can download it
