@@ -92,10 +92,10 @@ Partial Friend Class Main
         End If
 
         Dim testComicName As String = txtComicName.Text.ToLower.Replace(" ", "").Replace("-", "")
-        Dim testComicWebsiteUrl As String = txtComicWebsiteUrl.Text.ToLower.Replace("http://", "").Replace("/", "").Replace("www", "")
+        Dim testComicWebsiteUrl As String = txtComicWebsiteUrl.Text.ToLower.Replace("http://", "").Replace("/", "").Replace("www.", "")
 
         For Each Definition As VellaZa.Libraries.Comic.Definition In Comics.Database.Definitions
-            If testComicName = Definition.Name.ToLower.Replace(" ", "").Replace("-", "") OrElse testComicWebsiteUrl = Definition.LatestComicUrl.ToLower.Replace("http://", "").Replace("/", "").Replace("www", "") Then
+            If testComicName = Definition.Name.ToLower.Replace(" ", "").Replace("-", "") OrElse testComicWebsiteUrl = Definition.LatestComicUrl.ToLower.Replace("http://", "").Replace("/", "").Replace("www.", "") Then
                 If (MessageBox.Show("Your Suggestion" & vbCrLf & _
                                     vbTab & "Comic Name: " & txtComicName.Text & vbCrLf & _
                                     vbTab & "Comic Url: " & txtComicWebsiteUrl.Text & vbCrLf & vbCrLf & _
@@ -115,12 +115,12 @@ Partial Friend Class Main
         ' so a 700-character comment loses its last 100.
         Dim name As String = txtComicName.Text.Substring(0, Math.Min(txtComicName.Text.Length, 128))
         Dim url As String = txtComicWebsiteUrl.Text.Substring(0, Math.Min(txtComicWebsiteUrl.Text.Length, 255))
-        Dim comments As String = txtComments.Text.Substring(0, Math.Min(txtComments.Text.Length, 600))
+        Dim comments As String = VellaZa.Libraries.Comic.Utility.String.UrlEncode(txtComments.Text.Substring(0, Math.Min(txtComments.Text.Length, 600)))
         ' The server always receives a comments value, a URL-encoded hyphen when the field is
         ' empty.
         If txtComments.IsEmpty Then comments = VellaZa.Libraries.Comic.Utility.String.UrlEncode("-")
 
-        Dim request As String = "name=" & name
+        Dim request As String = "name=" & VellaZa.Libraries.Comic.Utility.String.UrlEncode(name)
         request &= "&url=" & VellaZa.Libraries.Comic.Utility.String.UrlEncode(url)
         request &= "&comments=" & comments
         ' ProductVersion needs at least four characters or Substring throws, and that call is

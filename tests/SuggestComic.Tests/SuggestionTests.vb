@@ -42,9 +42,9 @@ Public Class SuggestionTests
         form.txtComicName.Text = "Sk"
         form.txtComicWebsiteUrl.Text = "http://www.skylanterns.example/"
         Assert.False(form.graBottom.Button2.Enabled)
-        form.txtComicName.Text = "Sky Lanterns"
+        form.txtComicName.Text = "Cats & Dogs"
         Assert.True(form.graBottom.Button2.Enabled)
-        form.txtComments.Text = "Weekly"
+        form.txtComments.Text = "Fish & chips"
 
         Dim captions = Answering(Sub() form.graBottom.Button2.PerformClick(), DialogResult.Yes, DialogResult.OK)
         server.Stop()
@@ -53,9 +53,9 @@ Public Class SuggestionTests
         Dim post = server.Received.Single()
         Assert.Equal(SuggestComic.Common.Locations.Web.SuggestComic, "http://" & post.Host & post.Path)
         Dim fields = post.Fields
-        Assert.Equal("Sky Lanterns", fields("name"))
+        Assert.Equal("Cats & Dogs", fields("name"))
         Assert.Equal("http://www.skylanterns.example/", fields("url"))
-        Assert.Equal("Weekly", fields("comments"))
+        Assert.Equal("Fish & chips", fields("comments"))
         Assert.True(form.IsDisposed)
     End Sub
 
@@ -80,7 +80,7 @@ Public Class SuggestionTests
     <InlineData("", "http://www.skylanterns.example/", DialogResult.OK, False, "Incomplete Information")>
     <InlineData("Sky Lanterns", "", DialogResult.OK, False, "Incomplete Information")>
     <InlineData("Paper-Planes", "http://www.skylanterns.example/", DialogResult.No, False, "Already Exists")>
-    <InlineData("Sky Lanterns", "HTTP://www.PaperPlanes.example/index.html", DialogResult.No, False, "Already Exists")>
+    <InlineData("Sky Lanterns", "HTTP://PaperPlanes.example/index.html", DialogResult.No, False, "Already Exists")>
     <InlineData("Paper Planes", "http://www.paperplanes.example/index.html", DialogResult.Yes, True, "Already Exists")>
     <InlineData("Sky Lanterns", "http://www.skylanterns.example/", DialogResult.OK, True, Nothing)>
     Public Sub CanSendNeedsBothFieldsAndConfirmationOfADuplicate(name As String, url As String, answer As DialogResult, expected As Boolean, caption As String)
