@@ -53,4 +53,16 @@ Public Class SettingsTests
         Directory.CreateDirectory(Path.Combine(folder, "Comic-3"))
         Assert.Equal("Comic-2", Ixmetec.General.Utility.IO.Directory.GetNextUniqueName(folder, "Comic-?"))
     End Sub
+
+    <Fact>
+    Public Sub FilesSortedByDateGiveBareNamesOldestFirst()
+        For Each name In {"a.png", "b.png", "c.png"}
+            File.WriteAllText(Path.Combine(folder, name), name)
+        Next
+        File.SetCreationTime(Path.Combine(folder, "a.png"), Date.Now.AddDays(-1))
+        File.SetLastWriteTime(Path.Combine(folder, "a.png"), Date.Now.AddDays(-1))
+        File.SetCreationTime(Path.Combine(folder, "b.png"), Date.Now.AddDays(-3))
+        File.SetLastWriteTime(Path.Combine(folder, "b.png"), Date.Now.AddDays(-3))
+        Assert.Equal({"b.png", "a.png", "c.png"}, Ixmetec.General.Utility.IO.Directory.GetFilesSortedByDate(folder, "*.png"))
+    End Sub
 End Class

@@ -154,7 +154,7 @@ Public Class Directory
             ' Couldn't delete from a previous run.
         End Try
 
-        Dim tw As TextWriter
+        Dim tw As TextWriter = Nothing
         Try
             tw = System.IO.File.CreateText(testFile)
             tw.WriteLine("This is a test by " & applicationName & " to see if this path is writable.")
@@ -164,6 +164,8 @@ Public Class Directory
             tw.Close()
             System.IO.File.Delete(testFile)
         Catch ex As Exception
+            ' A failed write or flush still closes the file, so the test file isn't left locked.
+            If tw IsNot Nothing Then Try : tw.Dispose() : Catch : End Try
             Return False
         End Try
         Return True
@@ -324,8 +326,9 @@ Public Class Directory
                 For i As Integer = 0 To files.Length - 1
                     ' The Like test rechecks the file name against the pattern. It drops extra
                     ' matches Directory.GetFiles returns for three-letter extensions, e.g. *.jpe
-                    ' also finding .jpeg files.
-                    If files(i).LastIndexOf(".", StringComparison.CurrentCultureIgnoreCase) > 0 AndAlso System.IO.Path.GetFileName(files(i)) Like filePattern(index) Then
+                    ' also finding .jpeg files. Both sides are lower-cased, so the check ignores
+                    ' case as the file system's search does on Windows.
+                    If files(i).LastIndexOf(".", StringComparison.CurrentCultureIgnoreCase) > 0 AndAlso System.IO.Path.GetFileName(files(i)).ToLower() Like filePattern(index).ToLower() Then
                         If returnFullPath = True Then
                             fileNames.Add(files(i))
                         Else
@@ -345,9 +348,10 @@ Public Class Directory
         Dim fileList As New List(Of String)
         Dim sortList As New List(Of GetFilesSortedByDateContainer)
         Dim finalList As New List(Of String)
-        fileList = GetFiles(path, searchPattern, returnFullPath, searchOption)
+        ' Creation times are read from full paths; bare names are handed back when asked for.
+        fileList = GetFiles(path, searchPattern, True, searchOption)
         For i As Integer = 0 To fileList.Count - 1
-            sortList.Add(New GetFilesSortedByDateContainer(fileList(i), (New FileInfo(fileList(i))).CreationTime))
+            sortList.Add(New GetFilesSortedByDateContainer(If(returnFullPath, fileList(i), System.IO.Path.GetFileName(fileList(i))), (New FileInfo(fileList(i))).CreationTime))
         Next
         sortList.Sort()
         For Each fileItem In sortList
