@@ -1045,9 +1045,9 @@ namespace VellaZa.Libraries.Comic
 
             Parent.RaiseEvent_DeveloperLog(DevelopersLogType.ImageFilesMatches, matchedComics);
 
-            // This block runs only when the index parses to a number above zero. Otherwise the
-            // method reports no match.
-            if (matchedComics.Count > 0 && matchedComics is not null && matchedComics.Count > 0 && Conversion.Val(_comicImageIndex) > 0d)
+            // This block runs only when the index parses to a number above zero, or is "first" or
+            // "last". Otherwise the method reports no match.
+            if (matchedComics.Count > 0 && matchedComics is not null && matchedComics.Count > 0 && (Conversion.Val(_comicImageIndex) > 0d || _comicImageIndex.ToLower() is "first" or "last"))
             {
                 int useIndex = checked((int)Math.Round(Conversion.Val(_comicImageIndex)));
                 ComicItem tempComic = null;
@@ -1817,11 +1817,10 @@ namespace VellaZa.Libraries.Comic
             }
 
             string attValue = att.Value;
-            // "./x" becomes "/x". That means it is then resolved from the host root, not from the
-            // current folder.
+            // "./x" becomes "x", so it is resolved from the current folder.
             if (attValue.StartsWith("./"))
             {
-                attValue = attValue.Substring(1);
+                attValue = attValue.Substring(2);
 
             }
 
@@ -1929,7 +1928,7 @@ namespace VellaZa.Libraries.Comic
             string tempLink = att.Value;
             if (tempLink.StartsWith("./"))
             {
-                tempLink = tempLink.Substring(1);
+                tempLink = tempLink.Substring(2);
             }
 
             if (tempLink.StartsWith(uri.Scheme))
@@ -2206,6 +2205,7 @@ namespace VellaZa.Libraries.Comic
             {
                 Parent.RaiseEvent_DebugLog(LogType.Fatal, this, "Error creating initial comic file: " + ex.Message);
                 ErrorMsg = ex.Message;
+                httpRequestResponse.Close();
                 return false;
             }
 
@@ -2233,7 +2233,7 @@ namespace VellaZa.Libraries.Comic
                     {
                         downloadFileInfoCallback.EventDownloadPercentage(this, uri, localFileName, dataReadFile);
                         // Cancel is read only after each chunk has been written. A cancelled
-                        // download leaves a partial file on disk and returns false.
+                        // download deletes its partial file and returns false.
                         if (downloadFileInfoCallback.Cancel)
                         {
                             break;
@@ -2246,6 +2246,7 @@ namespace VellaZa.Libraries.Comic
             {
                 stream.Close();
                 fileStream.Close();
+                System.IO.File.Delete(localFileName);
                 ErrorMsg = ex.Message;
                 Parent.RaiseEvent_DebugLog(LogType.Fatal, this, "Error during read/write of comic image data. Url: " + uri.ToString() + ". Error: " + ex.Message);
                 return false;
@@ -2266,6 +2267,11 @@ namespace VellaZa.Libraries.Comic
             if (downloadFileInfoCallback is null)
             {
                 return true;
+            }
+
+            if (downloadFileInfoCallback.Cancel)
+            {
+                System.IO.File.Delete(localFileName);
             }
 
             return !downloadFileInfoCallback.Cancel;

@@ -39,6 +39,9 @@ Public Class ComicSite
             Next
             Pages("/images/logo.png") = strip
             Pages("/index.html") = Pages("/" & latest & ".html")
+            ' A subfolder whose links start with "./".
+            Pages("/comics/home.html") = Encoding.UTF8.GetBytes("<html><body><a href=""./latest.html"">Latest</a></body></html>")
+            Pages("/comics/latest.html") = Encoding.UTF8.GetBytes("<html><body><img src=""./strip" & latest & ".png""></body></html>")
         End SyncLock
     End Sub
 

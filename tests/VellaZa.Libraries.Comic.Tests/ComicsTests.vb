@@ -43,6 +43,11 @@ Public Class ComicsTests
     <Fact>
     Public Sub DownloadWritesTheStripAndThenReportsAlreadyExists()
         Dim strip = LoadComics().Database.Definitions(0)
+        ' A cancelled download leaves no file behind to be taken as already downloaded.
+        Dim cancel As New Definition.DownloadFileInfo
+        AddHandler cancel.DownloadPercentage, Sub(d, u, f, n) cancel.Cancel = True
+        Assert.NotNull(strip.Download(cancel, Folder))
+        Assert.Empty(Directory.GetFiles(Folder, "stripsite-*"))
         Dim item = strip.Download(Nothing, Folder)
         Assert.Equal(Path.Combine(Folder, "stripsite-comics-strip3.png"), item.DownloadedFile)
         Assert.True(File.Exists(item.DownloadedFile))
@@ -82,6 +87,13 @@ Public Class ComicsTests
         strip.ComicImage = "\.png$"
         Assert.Equal(Site.Url & "images/logo.png", strip.GetComicLatestUrl().ImageUrl)
         strip.ComicImageIndex = "1"
+        Assert.Equal(Site.Url & "comics/strip3.png", strip.GetComicLatestUrl().ImageUrl)
+        strip.ComicImageIndex = "first"
+        Assert.Equal(Site.Url & "images/logo.png", strip.GetComicLatestUrl().ImageUrl)
+        ' "./" links, for the redirect and for the image, stay in the page's folder.
+        strip.ComicImageIndex = ""
+        strip.LatestComicUrl = Site.Url & "comics/home.html"
+        strip.RedirectUrl = "latest"
         Assert.Equal(Site.Url & "comics/strip3.png", strip.GetComicLatestUrl().ImageUrl)
     End Sub
 
