@@ -39,7 +39,7 @@ Public Class Startup
     Friend Shared Property NoStartupUpdateChecks As Boolean
     Friend Shared Property NoLanguageConversions As Boolean
 
-    Friend Shared Property ExceptionHandler
+    Friend Shared Property ExceptionHandler As VellaZa.Pique.PiqueExceptionHandler
 
 #End Region
 
@@ -91,7 +91,7 @@ Public Class Startup
             If delay IsNot Nothing Then
                 ' Zero, negative or non-numeric delays are ignored. "-delay=2.5" sleeps 2500 ms.
                 If Val(delay) > 0 Then
-                    Thread.Sleep(Val(CDbl(delay) * 1000))
+                    Thread.Sleep(Val(delay) * 1000)
                 End If
             End If
     End Sub
@@ -126,7 +126,7 @@ Public Class Startup
                 Dim arg As String() = argument.Split("="c)
                 If arg.Length > 0 Then
                     Select Case arg(0)
-                        Case "-delay" : Return arg(1)
+                        Case "-delay" : If arg.Length > 1 Then Return arg(1)
                     End Select
                 End If
             End If

@@ -10,7 +10,7 @@ Public Class ArchiveTests
     Public Sub New()
         Common.Locations.File.ComicsOriginal = Path.Combine(home, "Comics.xml")
         File.WriteAllText(Path.Combine(home, "Comics.xml"), "<Comics Version=""1""><Definitions /></Comics>")
-        File.WriteAllText(Path.Combine(TestHome.Data, "ComicsUser.xml"), "<Comics><Definitions><Definition Name=""Mine A"" /></Definitions></Comics>")
+        File.WriteAllText(Path.Combine(TestHome.Data, "ComicsUser.xml"), "<Comics><Definitions><Definition Name=""Mine A"" /><Definition Name=""Mine: B"" /></Definitions></Comics>")
         Startup.NoStartupUpdateChecks = True
         Strip("Mine A", "strip10", 20, 20, 3)
         Strip("Mine A", "strip2", 40, 3000, 2)
@@ -73,7 +73,13 @@ Public Class ArchiveTests
 
     <Fact>
     Public Sub NavigationStepsThroughStripsInDateOrder()
+        ' Mine: B's folder is named without the colon; a folder of no comic is listed as lost.
+        Strip("Mine B", "b1", 20, 20)
+        Strip("Lost C", "c1", 20, 20)
         Dim main As Forms.Main = Open()
+        Dim names = main.lvwComics.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToList()
+        Assert.DoesNotContain("Mine B", names)
+        Assert.Contains("Lost C", names)
         Assert.Equal("strip1   •   3/3", main.mnuArchiveIndicator.Text)
         main.mnuGoPrevious.PerformClick() : Assert.Equal("strip2", Shown())
         main.mnuGoFirst.PerformClick() : Assert.Equal("strip10", Shown())
@@ -81,6 +87,9 @@ Public Class ArchiveTests
         main.mnuGoLast.PerformClick() : Assert.Equal("strip1", Shown())
         main.lvwComics_KeyUp(main.lvwComics, New KeyEventArgs(Keys.Left Or Keys.Shift)) : Assert.Equal("strip10", Shown())
         Raise(main.lvwComics, "OnMouseUp", New MouseEventArgs(MouseButtons.XButton2, 1, 0, 0, 0)) : Assert.Equal("strip2", Shown())
+        ' From a strip no longer listed, previous goes to the last.
+        Comics.Archive.CurrentFilename = Path.Combine(archive, "Mine A", "gone.png")
+        main.mnuGoPrevious.PerformClick() : Assert.Equal("strip1", Shown())
     End Sub
 
     <Fact>
@@ -93,18 +102,18 @@ Public Class ArchiveTests
         Dim browser As Forms.ArchiveBrowser = Common.Forms.ArchiveBrowser
         Assert.Equal({"strip10", "strip2", "strip1"}, Listed())
         browser.lvwComics.Items(0).Selected = True
-        Raise(browser.lvwComics, "OnAfterLabelEdit", New LabelEditEventArgs(0, "strip3"))
-        Assert.Equal("strip3", Shown())
+        Raise(browser.lvwComics, "OnAfterLabelEdit", New LabelEditEventArgs(0, "strip3.a"))
+        Assert.Equal("strip3.a", Shown())
         browser.lvwComics.Items(1).Selected = True
         browser.tbrMain_Delete.PerformClick()
         Assert.False(File.Exists(Path.Combine(archive, "Mine A", "strip2.png")))
-        ' By name strip1 comes before strip3, the older.
+        ' By name strip1 comes before strip3.a, the older.
         Reply(DialogResult.Yes)
         browser.tbrMain_Sort_ByName.PerformClick()
-        Assert.Equal({"strip1", "strip3"}, Listed())
+        Assert.Equal({"strip1", "strip3.a"}, Listed())
         Reply(DialogResult.Yes)
         browser.tbrMain_Sort_Reverse.PerformClick()
-        Assert.Equal({"strip3", "strip1"}, Listed())
+        Assert.Equal({"strip3.a", "strip1"}, Listed())
         browser.lvwComics.Items(1).Selected = True
         browser.tbrMain_Bookmark.PerformClick()
         browser.lvwComics.Items(0).Selected = True

@@ -76,6 +76,23 @@ Public Class ShellTests
         Assert.DoesNotContain("ShowZoomControls", File.ReadAllText(Common.Locations.File.Settings))
     End Sub
 
+    <Fact>
+    Public Sub ArchivePathPickedInItsDialogIsSaved()
+        OpenMain()
+        Dim picked As String = Directory.CreateDirectory(Path.Combine(home, "picked")).FullName
+        Driving(Sub() Common.Forms.Main.mnuTools_Settings.PerformClick(),
+                               Sub(window)
+                                   Dim settings = DirectCast(window, Forms.Settings)
+                                   settings.prpSettings.SelectedGridItem = Row(settings.prpSettings, "ArchivePath")
+                                   settings.graBottom.Button1.PerformClick()
+                               End Sub,
+                               Sub(folderDialog)
+                                   Application.OpenForms.OfType(Of Forms.Settings).First.dlgFolder.SelectedPath = picked
+                                   folderDialog.DialogResult = DialogResult.OK
+                               End Sub)
+        Assert.Contains(picked, File.ReadAllText(Common.Locations.File.Settings))
+    End Sub
+
     ''' <summary>
     ''' A missing archive path keeps the Settings window open; one that is not writable turns
     ''' archiving off when the settings are applied.
@@ -119,6 +136,18 @@ Public Class ShellTests
         Assert.Equal("Default One", Common.Forms.Log.labDevelopers_ComicDefinition.Text)
         Assert.Equal({"Started"}, Common.Forms.Log.lvwDevelopers_Methods.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Assert.StartsWith("Name: Default One", Common.Forms.Log.tvwDevelopers_Details.Nodes(0).Text)
+        ' A failed preview tells its error instead of showing the earlier preview again.
+        Using earlier As New Bitmap(4, 4)
+            earlier.Save(Common.Locations.File.DeveloperPreview, Imaging.ImageFormat.Png)
+        End Using
+        Common.Forms.Log.tvwDevelopers_Details.SelectedNode = Common.Forms.Log.tvwDevelopers_Details.Nodes.Add("[1]: http://127.0.0.1:9/strip.png")
+        Common.Forms.Log.ctxDevelopers_Preview.Enabled = True
+        Common.Forms.Log.ctxDevelopers_Preview.PerformClick()
+        While Common.Forms.Log.bkgPreview.IsBusy
+            Application.DoEvents()
+        End While
+        Assert.StartsWith("Error during download", Common.Forms.Log.labDevelopers_ImagePreview.Text)
+        Assert.Null(Common.Forms.Log.picDevelopers_ImagePreview.Image)
         Common.Forms.ShowLog()
         Assert.Null(Common.Forms.Log)
 

@@ -26,10 +26,21 @@ Public Class StartTests
         Dim listed = Common.Forms.Main.lvwComics.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).OrderBy(Function(t) t)
         Assert.Equal({"Mine A", "Mine B"}, listed)
         Assert.Equal(2, Common.Forms.Main.cboCategory.SelectedIndex)
+        Dim categories As Integer = Common.Forms.Main.cboCategory.Items.Count
 
         Common.Forms.Main.Close()
         Assert.Contains("<LastSelectedCategory>2</LastSelectedCategory>", File.ReadAllText(Path.Combine(data, "Settings.xml")))
         Assert.True(File.Exists(Path.Combine(data, "ComicVersions.xml")))
+
+        ' A saved category one past the list starts on the first; starting minimised keeps the tray icon.
+        File.WriteAllText(Path.Combine(data, "Settings.xml"), "<Settings><LastSelectedCategory>" & categories & "</LastSelectedCategory><StartMinimised>true</StartMinimised><ShowTrayIcon>false</ShowTrayIcon><CheckForApplicationUpdate>false</CheckForApplicationUpdate></Settings>")
+        Common.Settings.Load()
+        Assert.True(Common.Settings.Main.ShowTrayIcon)
+        Common.Settings.Main.StartMinimised = False
+        Common.Forms.Main = New Forms.Main()
+        Common.Forms.Main.Show()
+        Assert.Equal(0, Common.Forms.Main.cboCategory.SelectedIndex)
+        Common.Forms.Main.Close()
     End Sub
 
 End Class

@@ -148,11 +148,11 @@ Class Archive
     ''' </summary>
     Private Shared Sub DisplayComicFromArchive(index As Integer)
 
-        ' An index of -1 means the last strip. Indices past the end are ignored.
+        ' A negative index means the last strip. Indices past the end are ignored.
         If List.Count = 0 Then
             'NOP
             Return
-        ElseIf index = -1 Then
+        ElseIf index < 0 Then
             DisplayLastComic()
             Return
         ElseIf index > List.Count - 1 Then
@@ -230,7 +230,7 @@ Class Archive
             SetNavigationControls(False, False, False, False)
 
             ' A file that is not in the list is shown as 1 of 1 with navigation disabled.
-            Main.mnuArchiveIndicator.Text = GetArchiveIndicatorText(1, 1, fileName)
+            Main.mnuArchiveIndicator.Text = GetArchiveIndicatorText(0, 1, fileName)
 
             Return
         End If

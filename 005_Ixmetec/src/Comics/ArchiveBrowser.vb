@@ -176,8 +176,9 @@ Namespace Comics
             Common.Forms.Main.UserIsRenamingComic = True
 
             ' Keeps the current file's extension. "strip 5" with a current "a.png" becomes "strip
-            ' 5.png", and so does "strip 5.jpg". Text after the last dot is also replaced, so
-            ' "Vol.2" becomes "Vol.png".
+            ' 5.png", and so does "strip 5.jpg". Text after another dot stays, so "Vol.2" becomes
+            ' "Vol.2.png".
+            If Not Helpers.Imaging.SupportedFormats.Split(";"c).Contains("*" & System.IO.Path.GetExtension(newName).ToLower) Then newName &= "."
             newName = System.IO.Path.ChangeExtension(newName, System.IO.Path.GetExtension(Archive.CurrentFilename))
             Dim filename As String = Archive.RenameFilename(Archive.CurrentFilename, newName)
             If filename IsNot Nothing Then

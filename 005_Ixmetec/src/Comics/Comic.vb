@@ -248,6 +248,7 @@ Namespace Comics
 			Try
 				Helpers.Xml.Save(AltText, folderPath)
 			Catch ex As Exception
+				Common.Logging.Add(Enumeration.LogType.Fatal, "The alt text could not be saved to " & folderPath & ": " & ex.Message)
 
 			End Try
 		End Sub

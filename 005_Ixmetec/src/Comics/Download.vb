@@ -91,8 +91,11 @@ Namespace Comics
                     End If
                 End If
             Catch ex As Exception
-                ' On any failure, the displayed image is cleared only if this comic is still on
-                ' screen. The reset steps after the Try still run.
+                ' On any failure, the error is logged and the download counts as failed; the
+                ' displayed image is cleared only if this comic is still on screen. The reset steps
+                ' after the Try still run.
+                Common.Logging.Add(Enumeration.LogType.Fatal, "The download of " & comicDef.Name & " failed: " & ex.Message)
+                comicItem = Nothing
                 If Not Comic.CurrentComic Is Nothing AndAlso Comic.CurrentComic.Name = comicDef.Name Then Common.Gui.SetComicImage(Nothing)
             End Try
             ' This reset runs on both the success path and the failure path.

@@ -128,9 +128,8 @@ Namespace Comics
                         If Not comicDef Is Nothing AndAlso Not comicDef.IsNew Then comicDef.CheckForUpdate(Comic.Service)
                     End If
                     ' Checked after each item, so a stop takes effect between checks, not during
-                    ' one.
+                    ' one. It is left set, so every other worker stops too.
                     If StopPressed Then
-                        StopPressed = False
                         Exit Sub
                     End If
                 End If

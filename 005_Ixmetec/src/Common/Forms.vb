@@ -29,6 +29,7 @@ Friend Class Forms
     Friend Shared Sub ShowImportDirectory(ByVal directory As String)
         Dim out As New Ixmetec.Forms.ImportDirectory(directory)
         out.ShowDialog(Main)
+        out.Dispose()
     End Sub
     Friend Shared Sub ShowLog()
         ' Close does not clear Log here, so reopening needs it reset to Nothing elsewhere.

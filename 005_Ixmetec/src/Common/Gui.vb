@@ -723,7 +723,8 @@ Namespace Common
             End If
 
             'Parse the fields
-            If total > 1 Then currentPosition += 1
+            ' Positions come zero-based and are shown from one.
+            currentPosition += 1
             display = display.Replace("$current", currentPosition.ToString("N0"))
             display = display.Replace("$total", total.ToString("N0"))
 

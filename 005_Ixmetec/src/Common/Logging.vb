@@ -154,6 +154,8 @@ Namespace Common
             End If
 
             Dim stale As Boolean = Common.Logging.AddDeveloperLogItem(method, data)
+            ' Closed meanwhile: the entry is kept for the next time the Log form shows.
+            If Forms.Log Is Nothing Then Return
             If stale = False Then DisplayDevelopersLog(Forms.Log.lvwDevelopers_Methods, Forms.Log.tvwDevelopers_Details)
             ' For GetDefinition and Started, data must be a Definition, or CType throws.
             If method = DevelopersLogType.GetDefinition OrElse method = DevelopersLogType.Started Then

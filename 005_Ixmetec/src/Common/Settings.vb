@@ -23,7 +23,8 @@ Namespace Common
         Friend Shared Sub Load()
             Main = Helpers.Xml.Load(Of Ixmetec.Types.Settings)(Locations.File.Settings)
             If Main Is Nothing Then Main = New Types.Settings
-            If Main.StartMinimised AndAlso Main.ShowTrayIcon = False Then Main.ShowTrayIcon = False
+            ' Starting minimised needs the tray icon to bring the window back.
+            If Main.StartMinimised AndAlso Main.ShowTrayIcon = False Then Main.ShowTrayIcon = True
             ' Forced on at every load, whatever the saved file holds.
             Main.AutoDownloadOnViewNextNewComic = True
             User = Global.Ixmetec.Settings.User.Load(Locations.File.SettingsUser)
@@ -31,7 +32,7 @@ Namespace Common
         End Sub
 
         Friend Shared Sub Save()
-            If Main.StartMinimised AndAlso Main.ShowTrayIcon = False Then Main.ShowTrayIcon = False
+            If Main.StartMinimised AndAlso Main.ShowTrayIcon = False Then Main.ShowTrayIcon = True
             Try
                 Helpers.Xml.Save(Main, Locations.File.Settings)
             Catch ex As Exception

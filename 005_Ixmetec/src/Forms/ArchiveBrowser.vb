@@ -327,6 +327,8 @@ Friend Class ArchiveBrowser
             End If
         End If
 
+        ' Without a comic there is nothing to download, unless catching up.
+        If Comics.Update.IsCatchingUp = False AndAlso Comics.Comic.CurrentComic Is Nothing Then Exit Sub
         ' AndAlso skips the confirmation while catching up. In that case the download flag is also
         ' left unset.
         If Comics.Update.IsCatchingUp = False AndAlso _

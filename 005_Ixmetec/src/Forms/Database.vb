@@ -84,6 +84,7 @@ Friend Class Database
         Dim mstr As SizeF = g.MeasureString(text, font, width, frmt)
         'dispose the Graphics object
         g.Dispose()
+        frmt.Dispose()
         'return
         GetTextHeight = CInt(mstr.Height)
 

@@ -159,7 +159,7 @@ Friend Class Log
                         End With
                     End With
                 Case DevelopersLogType.ComicDefinitions
-                    If DirectCast(.Data, Collections.Generic.List(Of String)).Count > 0 Then tvwDevelopers_Details.Nodes.Add(DirectCast(.Data, String)) Else tvwDevelopers_Details.Nodes.Clear()
+                    If DirectCast(.Data, Collections.Generic.List(Of String)).Count > 0 Then tvwDevelopers_Details.Nodes.AddRange(DirectCast(.Data, Collections.Generic.List(Of String)).ConvertAll(Function(name) New TreeNode(name)).ToArray) Else tvwDevelopers_Details.Nodes.Clear()
                 Case DevelopersLogType.DownloadFile, DevelopersLogType.RedirectUrl, DevelopersLogType.RedirectUrls, DevelopersLogType.RedirectUrlsMatches
                     ' Entries are numbered from 1, as "[1]: ...".
                     Dim n As Integer = 1
@@ -245,6 +245,8 @@ Friend Class Log
         If tvwDevelopers_Details.SelectedNode.Parent IsNot Nothing Then
             Exit Sub
         End If
+        ' One preview downloads at a time.
+        If bkgPreview.IsBusy Then Exit Sub
         ' The busy message is shown and the old image cleared before the download starts. The
         ' cursor is restored in RunWorkerCompleted.
         labDevelopers_ImagePreview.Text = "Please wait, downloading preview..."
@@ -252,7 +254,10 @@ Friend Class Log
         picDevelopers_ImagePreview.Visible = False
         picDevelopers_ImagePreview.Image = Nothing
         Me.Cursor = Cursors.AppStarting
-        Dim imageData As String = tvwDevelopers_Details.SelectedNode.Text.Substring(tvwDevelopers_Details.SelectedNode.Text.IndexOf("]"c) + 1)
+        ' "[n] link" and "[n]: link" rows both give the link.
+        Dim imageData As String = tvwDevelopers_Details.SelectedNode.Text.Substring(tvwDevelopers_Details.SelectedNode.Text.IndexOf("]"c) + 1).TrimStart(":"c, " "c)
+        ' An earlier preview is removed, so a failed download doesn't show it again.
+        Helpers.IO.DeleteFile(Common.Locations.File.DeveloperPreview)
         bkgPreview.RunWorkerAsync(imageData)
     End Sub
 
@@ -264,7 +269,7 @@ Friend Class Log
                 ' so RunWorkerCompleted still runs after a failed download.
                 My.Computer.Network.DownloadFile(New Uri(DirectCast(e.Argument, String)), Common.Locations.File.DeveloperPreview, "", "", False, 4000, True)
             Catch ex As Exception
-                labDevelopers_ImagePreview.Text = "Error during download: " & ex.Message & "."
+                e.Result = "Error during download: " & ex.Message & "."
             End Try
         ElseIf TypeOf e.Argument Is Definition.ComicItem Then
             Try
@@ -272,14 +277,16 @@ Friend Class Log
                 ' ImageUrl to the same preview file.
                 My.Computer.Network.DownloadFile(New Uri(DirectCast(e.Argument, Definition.ComicItem).ImageUrl), Common.Locations.File.DeveloperPreview, "", "", False, 4000, True)
             Catch ex As Exception
-                labDevelopers_ImagePreview.Text = "Error during download: " & ex.Message & "."
+                e.Result = "Error during download: " & ex.Message & "."
             End Try
         End If
     End Sub
 
     Private Sub bkgPreview_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkgPreview.RunWorkerCompleted
-        ' This runs on the UI thread once DoWork returns, whether the download succeeded or not.
+        ' This runs on the UI thread once DoWork returns, whether the download succeeded or not. A
+        ' failed download's error replaces the preview's own message.
         DisplayPreview()
+        If e.Result IsNot Nothing Then labDevelopers_ImagePreview.Text = CStr(e.Result)
         Me.Cursor = Cursors.Default
     End Sub
 

@@ -127,7 +127,7 @@ Partial Friend Class Main
         ' Ready
         UserFired = True
 
-        If cboCategory.Items.Count >= Comic.CurrentCategory Then
+        If cboCategory.Items.Count > Comic.CurrentCategory Then
             cboCategory.SelectedIndex = Comic.CurrentCategory
         Else
             cboCategory.SelectedIndex = 0

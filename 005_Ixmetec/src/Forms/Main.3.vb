@@ -136,7 +136,7 @@ Namespace Forms
                     Common.Forms.Main.mnuGoWebsiteNext.Visible = False
                     Common.Forms.Main.mnuComics_ThisComic_CatchUp.Enabled = False
 
-                    Common.Forms.Main.mnuComics_ThisComic.Text = "&Catch-Up"
+                    Common.Forms.Main.mnuComics_ThisComic.Text = vc.Name
                     Common.Forms.Main.mnuComics_ThisComic_DownloadPrevious.Enabled = False
 
                     Comics.Archive.Scan(vc)
@@ -590,18 +590,17 @@ Namespace Forms
             If dlgOpen.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 For Each Filename In dlgOpen.FileNames
                     Try
-                        ' Imported files keep their own names and go into the folder of the
-                        ' current strip file.
-                        DestinationFilename = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(Comics.Comic.CurrentFilename), System.IO.Path.GetFileName(Filename))
+                        ' Imported files keep their own names and go into the comic's folder.
+                        DestinationFilename = System.IO.Path.Combine(Path, System.IO.Path.GetFileName(Filename))
                         ' A false return and an exception are both listed as failures; the loop
                         ' carries on with the remaining files.
                         If Helpers.IO.CopyFile(Filename, DestinationFilename) Then
                             ImportedImages = ImportedImages + 1
                         Else
-                            msg &= "    " & System.IO.Path.GetFileName(Filename)
+                            msg &= "    " & System.IO.Path.GetFileName(Filename) & ControlChars.NewLine
                         End If
                     Catch ex As Exception
-                        msg &= "    " & System.IO.Path.GetFileName(Filename)
+                        msg &= "    " & System.IO.Path.GetFileName(Filename) & ControlChars.NewLine
                     End Try
                 Next
 

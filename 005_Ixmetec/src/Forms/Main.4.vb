@@ -106,7 +106,7 @@ Partial Friend Class Main
 			End If
 
 			' Select Previous Category
-			If Comics.Comic.CurrentCategory <= cboCategory.Items.Count Then
+			If Comics.Comic.CurrentCategory < cboCategory.Items.Count Then
 				cboCategory.SelectedIndex = CType(Comics.Comic.CurrentCategory, Integer)
 			Else
 				cboCategory.SelectedIndex = 0
@@ -470,7 +470,7 @@ Partial Friend Class Main
 		ctxComics_Advanced_CopyForumDefinitionToClipboard.Enabled = selectedIsComic
 		ctxComics_Advanced_MarkAsRead.Enabled = comicIsNew
 		ctxComics_Advanced_MarkAsUnreadDownloaded.Enabled = Not comicIsDownloadedNew
-		ctxComics_Advanced_RemoveArchive.Enabled = selectedIsComic
+		ctxComics_Advanced_RemoveArchive.Enabled = selectedIsComic AndAlso ctxComics_Advanced_RemoveArchive.Enabled
 		ctxComics_Report_NotWorking.Enabled = selectedIsComic
 		ctxComics_Report_Ended.Enabled = selectedIsComic
 	End Sub

@@ -313,15 +313,16 @@ Partial Class Main
             End If
         End If
 
-        ' Archive folders whose name matches no definition name (case-insensitive) are listed as
-        ' lost comics. This happens in every category.
+        ' Archive folders whose name matches no definition's folder name (case-insensitive) are
+        ' listed as lost comics. This happens in every category.
         Dim LostFoundArchives As List(Of String) = Helpers.Path.GetDirectories([Common].Locations.Path.ComicsArchive, True)
         If LostFoundArchives IsNot Nothing Then
             Dim knownComic As Comic.Definition
             Dim Existing As Boolean
             For Each Directory As String In LostFoundArchives
+                Existing = False
                 For Each knownComic In Comics.Comic.Service.Database.Definitions
-                    If knownComic.Name.ToLower = Helpers.Path.GetLastPath(Directory).ToLower Then Existing = True
+                    If knownComic.NameOsFriendly.ToLower = Helpers.Path.GetLastPath(Directory).ToLower Then Existing = True
                 Next
 
                 If Not Existing Then

@@ -111,6 +111,7 @@ Namespace Forms
 
                 If dlgFolder.ShowDialog(Me) = DialogResult.OK Then
                     Common.Settings.Main.ArchivePath = dlgFolder.SelectedPath
+                    SettingsChanged = True
                 End If
 
                 ' Moving the selection back to the previous row lets the ArchivePath row be

@@ -238,7 +238,8 @@ Namespace Helpers
             ' Wall-clock time, covering the process start, the output read and the wait.
             _lastOperationTime = DateTime.Now - startDateTime
 
-            Return (archiverProcess.ExitCode = 0)
+            Compress = (archiverProcess.ExitCode = 0)
+            archiverProcess.Dispose()
         End Function
 
         ''' <summary>
@@ -269,9 +270,10 @@ Namespace Helpers
             Dim strOut As StreamReader = archiverProcess.StandardOutput
 
             ' Both streams are fully read before the wait, so LastOutput and LastError hold
-            ' everything the tool printed.
+            ' everything the tool printed. Standard error is read alongside, so neither pipe fills.
+            Dim errRead As Task(Of String) = strErr.ReadToEndAsync()
             _lastOutput = strOut.ReadToEnd()
-            _lastError = strErr.ReadToEnd()
+            _lastError = errRead.Result
 
             If Not (archiverProcess Is Nothing) Then
                 If Not (archiverProcess.HasExited) Then
@@ -281,7 +283,8 @@ Namespace Helpers
 
             _lastOperationTime = DateTime.Now - startDateTime
 
-            Return (archiverProcess.ExitCode = 0)
+            Decompress = (archiverProcess.ExitCode = 0)
+            archiverProcess.Dispose()
         End Function
 
         ''' <summary>

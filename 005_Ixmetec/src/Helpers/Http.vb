@@ -77,6 +77,8 @@ Namespace Helpers
                 sResult = ""
             End If
 
+            myReader.Close()
+            myWebResponse.Close()
             Return sResult
         End Function
     End Class

@@ -40,6 +40,7 @@ Namespace Helpers
                 Dim graphic As Graphics = Graphics.FromImage(zoomedBitmap)
 
                 graphic.DrawImage(image, 0, 0, zoomedBitmap.Width, zoomedBitmap.Height)
+                graphic.Dispose()
 
                 Return zoomedBitmap
             End If

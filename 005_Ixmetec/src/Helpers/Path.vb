@@ -47,10 +47,10 @@ Namespace Helpers
                 path = path & System.IO.Path.DirectorySeparatorChar
             End If
 
-            ' The replace runs over the whole string, not just the end. Any doubled backslash
-            ' inside the path is collapsed too, e.g. "C:\Comics\\Batman" gives
-            ' "C:\Comics\Batman\".
-            Return path.Replace(System.IO.Path.DirectorySeparatorChar & System.IO.Path.DirectorySeparatorChar, System.IO.Path.DirectorySeparatorChar)
+            ' The replace runs over the whole string after its first character. Any doubled
+            ' backslash inside the path is collapsed too, e.g. "C:\Comics\\Batman" gives
+            ' "C:\Comics\Batman\", while a network path keeps its leading "\\".
+            Return path.Substring(0, 1) & path.Substring(1).Replace(System.IO.Path.DirectorySeparatorChar & System.IO.Path.DirectorySeparatorChar, System.IO.Path.DirectorySeparatorChar)
 
         End Function
 
@@ -169,8 +169,9 @@ Namespace Helpers
             ' Writable means a file can be created, written and deleted again, and a failure at
             ' any of these steps returns False. If only the final delete fails, the test file
             ' stays behind, which is why its text tells the user it may be removed.
+            Dim writer As System.IO.TextWriter = Nothing
             Try
-                Dim writer As System.IO.TextWriter = System.IO.File.CreateText(tempFile)
+                writer = System.IO.File.CreateText(tempFile)
                 ' applicationName only ends up in the file's text.
                 writer.WriteLine("This is a test by " & applicationName & " to see if this path is writable.")
                 writer.WriteLine("This file should ordinarily be deleted by the program, but")
@@ -180,6 +181,8 @@ Namespace Helpers
                 System.Windows.Forms.Application.DoEvents()
                 System.IO.File.Delete(tempFile)
             Catch ex As Exception
+                ' A failed write or flush still closes the file, so the test file isn't left locked.
+                If writer IsNot Nothing Then Try : writer.Dispose() : Catch : End Try
                 Return False
             End Try
 
@@ -414,7 +417,7 @@ Namespace Helpers
             ' A null path gives 0, and a null pattern means all files. Full paths are requested
             ' because FileInfo needs them to find each file.
             If path Is Nothing Then Return 0
-            If searchPattern Is Nothing Then searchPattern = "*.*"
+            If searchPattern Is Nothing Then searchPattern = "*"
 
             Dim files As List(Of String) = GetFiles(path, searchPattern, True, searchOption)
             Dim info As System.IO.FileInfo
@@ -455,8 +458,9 @@ Namespace Helpers
                         ' For a three-letter extension pattern, Directory.GetFiles also matches
                         ' longer extensions ("*.cbz" also returns "x.cbzx"), so the name must end
                         ' with the pattern's own extension. A pattern without a dot makes
-                        ' Substring throw, and the catch then adds the file unfiltered.
-                        If listing(discrete).EndsWith(allPatterns(i).Substring(allPatterns(i).LastIndexOf(".", System.StringComparison.OrdinalIgnoreCase)), System.StringComparison.OrdinalIgnoreCase) Then
+                        ' Substring throw, and the catch then adds the file unfiltered; ".*" takes
+                        ' any extension.
+                        If allPatterns(i).EndsWith(".*") OrElse listing(discrete).EndsWith(allPatterns(i).Substring(allPatterns(i).LastIndexOf(".", System.StringComparison.OrdinalIgnoreCase)), System.StringComparison.OrdinalIgnoreCase) Then
                             Dim item As New System.Windows.Forms.ListViewItem
                             item.Text = System.IO.Path.GetFileName(listing(discrete))
                             item.Tag = "FILE"
@@ -495,11 +499,12 @@ Namespace Helpers
                 Dim listing() As String = System.IO.Directory.GetFiles(path, allPatterns(i), searchOption)
                 For discrete As Integer = 0 To listing.Length - 1
                     ' Keeps only paths that contain a dot after the first character and whose file
-                    ' name matches the pattern under VB Like. This also rejects the
-                    ' longer-extension matches that Directory.GetFiles returns for three-letter
-                    ' extensions. Results follow pattern order.
+                    ' name matches the pattern under VB Like, ignoring case as the search does on
+                    ' Windows. This also rejects the longer-extension matches that
+                    ' Directory.GetFiles returns for three-letter extensions. Results follow
+                    ' pattern order.
                     If listing(discrete).LastIndexOf(".", System.StringComparison.CurrentCultureIgnoreCase) > 0 AndAlso _
-                        (System.IO.Path.GetFileName(listing(discrete)) Like allPatterns(i)) Then
+                        (System.IO.Path.GetFileName(listing(discrete)).ToLower() Like allPatterns(i).ToLower()) Then
                         If returnFullPath Then
                             al.Add(listing(discrete))
                         Else
@@ -527,12 +532,12 @@ Namespace Helpers
             Dim fileList As New List(Of GetFilesSortedByDateContainer)
             Dim returnList As New List(Of String)
 
-            stringList = GetFiles(path, searchPattern, returnFullPath, searchOption)
+            stringList = GetFiles(path, searchPattern, True, searchOption)
 
             For i As Integer = 0 To stringList.Count - 1
                 ' FileInfo resolves a bare file name against the current directory, so creation
-                ' times are read from full paths only when returnFullPath is True.
-                fileList.Add(New GetFilesSortedByDateContainer(stringList(i), New System.IO.FileInfo(stringList(i)).CreationTime))
+                ' times are read from full paths, and bare names are handed back when asked for.
+                fileList.Add(New GetFilesSortedByDateContainer(If(returnFullPath, stringList(i), System.IO.Path.GetFileName(stringList(i))), New System.IO.FileInfo(stringList(i)).CreationTime))
             Next
 
             ' Ascending order, oldest first. List.Sort is not stable, so files with identical

@@ -358,7 +358,7 @@ Namespace Types
 		End Property
 
 		Private _archivePath As String = Locations.Path.ComicsArchive
-		<Description("The location of the comic archive. Default is <your_profile>\Comical\Archive."), DefaultValue(""), Category("Archival"), Browsable(True)> _
+		<Description("The location of the comic archive. Default is <your_profile>\Comical\Archive."), Category("Archival"), Browsable(True)> _
 		Public Property ArchivePath() As String
 			Get
 				Return _archivePath
@@ -367,6 +367,16 @@ Namespace Types
 				_archivePath = value
 			End Set
 		End Property
+
+		' The default is the profile's archive folder, which no DefaultValue can name; the grid
+		' compares with it and resets to it through these two.
+		Private Function ShouldSerializeArchivePath() As Boolean
+			Return _archivePath <> Locations.Path.ComicsArchive
+		End Function
+
+		Private Sub ResetArchivePath()
+			_archivePath = Locations.Path.ComicsArchive
+		End Sub
 
 		Private _archivePromptForFilename As Boolean
 		<Description("If True, you will be asked to verify the filename of a comic when it is about to be archived to disk. Default is False."), Category("Archival"), Browsable(False), DefaultValue(False)> _
