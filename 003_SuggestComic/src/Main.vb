@@ -196,8 +196,8 @@ Partial Friend Class Main
         webReq.Method = "POST"
         webReq.Referer = Referrer
         ' ContentLength counts characters while StreamWriter writes UTF-8 bytes. The request must
-        ' therefore be ASCII-only for the two to agree, which is why non-Latin input is mentioned
-        ' when sending fails.
+        ' therefore be ASCII-only for the two to agree; the caller URL-encodes every value, so it
+        ' is.
         webReq.ContentLength = s.Length
         webReq.ContentType = "application/x-www-form-urlencoded"
         webReq.UserAgent = webReq.Referer
@@ -224,6 +224,8 @@ Partial Friend Class Main
         If sr.Peek > 0 Then result = sr.ReadToEnd
 
         If result Is Nothing Then result = ""
+        sr.Close()
+        res.Close()
         Return result
     End Function
 

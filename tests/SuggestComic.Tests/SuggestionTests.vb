@@ -44,7 +44,7 @@ Public Class SuggestionTests
         Assert.False(form.graBottom.Button2.Enabled)
         form.txtComicName.Text = "Cats & Dogs"
         Assert.True(form.graBottom.Button2.Enabled)
-        form.txtComments.Text = "Fish & chips"
+        form.txtComments.Text = "Fish & chips, café"
 
         Dim captions = Answering(Sub() form.graBottom.Button2.PerformClick(), DialogResult.Yes, DialogResult.OK)
         server.Stop()
@@ -55,7 +55,7 @@ Public Class SuggestionTests
         Dim fields = post.Fields
         Assert.Equal("Cats & Dogs", fields("name"))
         Assert.Equal("http://www.skylanterns.example/", fields("url"))
-        Assert.Equal("Fish & chips", fields("comments"))
+        Assert.Equal("Fish & chips, café", fields("comments"))
         Assert.True(form.IsDisposed)
     End Sub
 
