@@ -141,8 +141,9 @@ Friend Class Main
             Exit Sub
         End If
 
-        ' Open the user's default email client up...
-        Dim url As String = "mailto://" & Me.SelectedPlugin.IPlugin.Information.Author.Email
+        ' Open the user's default email client up, or the browser for a web address...
+        Dim url As String = "mailto:" & Me.SelectedPlugin.IPlugin.Information.Author.Email
+        If Me.SelectedPlugin.IPlugin.Information.Author.Email.ToLower.StartsWith("http") Then url = Me.SelectedPlugin.IPlugin.Information.Author.Email
         Try
             ' Any launch failure is shown to the user rather than escaping the handler.
             Process.Start(url)
