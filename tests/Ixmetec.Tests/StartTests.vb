@@ -43,4 +43,12 @@ Public Class StartTests
         Common.Forms.Main.Close()
     End Sub
 
+    <Fact>
+    Public Sub DelaySwitchWithoutAValueIsIgnored()
+        Dim flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static
+        GetType(Startup).GetField("_arguments", flags).SetValue(Nothing, New String() {"-hidesplash", "-delay"})
+        GetType(Startup).GetMethod("HandleParameters", flags).Invoke(Nothing, Nothing)
+        GetType(Startup).GetField("_arguments", flags).SetValue(Nothing, Nothing)
+    End Sub
+
 End Class
