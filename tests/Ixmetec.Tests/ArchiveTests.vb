@@ -192,6 +192,13 @@ Public Class ArchiveTests
         Drop(cbr)
         Assert.Equal("Issue 1", main.lvwComics.SelectedItems(0).Text)
         Assert.Equal(2, Comics.Archive.List.Count)
+        ' A tool that writes more warnings than a pipe holds still finishes.
+        Dim noisy As String = Path.Combine(home, "noisy7z")
+        File.WriteAllText(noisy, "#!/bin/sh" & vbLf & "head -c 200000 /dev/zero | tr '\0' w >&2" & vbLf)
+        Process.Start("chmod", "+x """ & noisy & """").WaitForExit()
+        Dim extract As New Helpers.Archive(noisy) With {.Filename = cbr}
+        Assert.True(extract.Decompress())
+        Assert.Equal(200000, extract.LastError.Length)
     End Sub
 
     <Fact>
