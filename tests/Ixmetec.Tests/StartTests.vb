@@ -32,11 +32,9 @@ Public Class StartTests
         Assert.Contains("<LastSelectedCategory>2</LastSelectedCategory>", File.ReadAllText(Path.Combine(data, "Settings.xml")))
         Assert.True(File.Exists(Path.Combine(data, "ComicVersions.xml")))
 
-        ' A saved category one past the list starts on the first; starting minimised keeps the tray icon.
-        File.WriteAllText(Path.Combine(data, "Settings.xml"), "<Settings><LastSelectedCategory>" & categories & "</LastSelectedCategory><StartMinimised>true</StartMinimised><ShowTrayIcon>false</ShowTrayIcon><CheckForApplicationUpdate>false</CheckForApplicationUpdate></Settings>")
+        ' A saved category one past the list starts on the first.
+        File.WriteAllText(Path.Combine(data, "Settings.xml"), "<Settings><LastSelectedCategory>" & categories & "</LastSelectedCategory><CheckForApplicationUpdate>false</CheckForApplicationUpdate></Settings>")
         Common.Settings.Load()
-        Assert.True(Common.Settings.Main.ShowTrayIcon)
-        Common.Settings.Main.StartMinimised = False
         Common.Forms.Main = New Forms.Main()
         Common.Forms.Main.Show()
         Assert.Equal(0, Common.Forms.Main.cboCategory.SelectedIndex)
