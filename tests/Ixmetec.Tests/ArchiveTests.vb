@@ -119,6 +119,12 @@ Public Class ArchiveTests
         browser.lvwComics.Items(0).Selected = True
         browser.tbrMain_BookmarkFind.PerformClick()
         Assert.Equal(1, browser.lvwComics.SelectedItems(0).Index)
+        ' With no comic selected there is no web archive to download.
+        Common.Forms.Main.lvwComics.SelectedItems.Clear()
+        Common.Forms.Main.lvwComics_SelectedIndexChanged(Nothing, Nothing)
+        Assert.Null(Comics.Comic.CurrentComic)
+        browser.tbrWebArchive_DownloadPrevious.PerformClick()
+        Assert.False(Comics.ArchiveBrowser.IsDownloadingWebArchive)
         ' Closing is refused while the web-archive download runs.
         Comics.ArchiveBrowser.IsDownloadingWebArchive = True
         Reply(DialogResult.No)

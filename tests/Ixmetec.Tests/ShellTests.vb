@@ -136,6 +136,10 @@ Public Class ShellTests
         Assert.Equal("Default One", Common.Forms.Log.labDevelopers_ComicDefinition.Text)
         Assert.Equal({"Started"}, Common.Forms.Log.lvwDevelopers_Methods.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Assert.StartsWith("Name: Default One", Common.Forms.Log.tvwDevelopers_Details.Nodes(0).Text)
+        Comics.Comic.Service.RaiseEvent_DeveloperLog(VellaZa.Libraries.Comic.DevelopersLogType.ComicDefinitions, New List(Of String) From {"Default One"})
+        Common.Forms.Log.lvwDevelopers_Methods.SelectedItems.Clear()
+        Common.Forms.Log.lvwDevelopers_Methods.Items(1).Selected = True
+        Assert.Equal("Default One", Common.Forms.Log.tvwDevelopers_Details.Nodes(0).Text)
         ' A failed preview tells its error instead of showing the earlier preview again.
         Using earlier As New Bitmap(4, 4)
             earlier.Save(Common.Locations.File.DeveloperPreview, Imaging.ImageFormat.Png)
@@ -150,6 +154,8 @@ Public Class ShellTests
         Assert.Null(Common.Forms.Log.picDevelopers_ImagePreview.Image)
         Common.Forms.ShowLog()
         Assert.Null(Common.Forms.Log)
+        ' An entry that arrives once the window has closed is kept for the next time.
+        Common.Logging.DeveloperLog(VellaZa.Libraries.Comic.DevelopersLogType.Started, Comics.Comic.Service.Database.Definitions(0))
 
         Dim saved As String = Path.Combine(home, "Ixmetec Log.txt")
         Assert.True(Common.Logging.Save(saved))
