@@ -187,6 +187,18 @@ Public Class ArchiveTests
         Choose("My Pics")
         Assert.Equal(2, Comics.Archive.List.Count)
         Assert.Equal(30, main.picComic.Image.Width)
+        ' Images imported into a virtual comic with no images yet go into its folder.
+        Dim empty As String = Directory.CreateDirectory(Path.Combine(home, "Empty Pics")).FullName
+        Reply(DialogResult.OK)
+        Drop(empty)
+        Choose("Empty Pics")
+        main.dlgOpen.FileName = Path.Combine(folder, "p1.png")
+        Reply(DialogResult.OK)
+        main.mnuFile_ImportImage.PerformClick()
+        Assert.True(File.Exists(Path.Combine(empty, "p1.png")))
+        Reply(DialogResult.Yes)
+        main.ctxComics_Remove.PerformClick()
+        Choose("My Pics")
         Reply(DialogResult.Yes)
         main.ctxComics_Remove.PerformClick()
         Assert.Null(Helpers.INI.GetSectionNames(Common.Locations.File.ComicsVirtual))
