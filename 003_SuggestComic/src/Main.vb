@@ -131,7 +131,6 @@ Partial Friend Class Main
         ' Removes every run of three spaces from the whole request, so four spaces become one and
         ' six become none.
         request = request.Replace("   ", "")
-        Dim result As String = Nothing
         Dim success As Boolean = False
 
         If MessageBox.Show("          " & name & vbCrLf & _
@@ -187,7 +186,6 @@ Partial Friend Class Main
         Dim res As HttpWebResponse
         Dim sw As StreamWriter
         Dim sr As StreamReader
-        Dim s As String = request
         Dim result As String = ""
 
         webReq = CType(WebRequest.Create(server), HttpWebRequest)
@@ -198,14 +196,14 @@ Partial Friend Class Main
         ' ContentLength counts characters while StreamWriter writes UTF-8 bytes. The request must
         ' therefore be ASCII-only for the two to agree; the caller URL-encodes every value, so it
         ' is.
-        webReq.ContentLength = s.Length
+        webReq.ContentLength = request.Length
         webReq.ContentType = "application/x-www-form-urlencoded"
         webReq.UserAgent = webReq.Referer
 
         sw = Nothing
         Try
             sw = New StreamWriter(webReq.GetRequestStream())
-            sw.Write(s)
+            sw.Write(request)
         Catch ex As Exception
             If sw IsNot Nothing Then sw.Close()
             ' A failed write returns text instead of throwing, which the caller cannot parse as a
