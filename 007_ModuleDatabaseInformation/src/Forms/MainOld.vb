@@ -14,11 +14,9 @@ Class MainOld
 
     Protected Overloads Overrides ReadOnly Property CreateParams() As CreateParams
         Get
-            Dim cp As CreateParams = MyBase.CreateParams
             ' Read when the window handle is created, so changing these parameters affects only
             ' windows created afterwards.
-            cp = Global.Ixmetec.General.Utility.Windows.Forms.GetCreateParamsForDropShadow(cp)
-            Return cp
+            Return Global.Ixmetec.General.Utility.Windows.Forms.GetCreateParamsForDropShadow(MyBase.CreateParams)
         End Get
     End Property
 
