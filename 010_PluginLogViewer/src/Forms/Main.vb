@@ -65,15 +65,15 @@ Friend Class Main
     End Sub
 
     Private Sub CopyToClipboard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdMain_CopyToClipboard.Click, cmdPlugins_CopyToClipboard.Click
-        Dim s As String
+        Dim logData As String
         If sender Is cmdMain_CopyToClipboard Then
-            s = GenerateLog(Core.Services.Logging.Main)
+            logData = GenerateLog(Core.Services.Logging.Main)
         Else
-            s = GenerateLog(Core.Services.Logging.Plugins)
+            logData = GenerateLog(Core.Services.Logging.Plugins)
         End If
-        If s Is Nothing Then Exit Sub
+        If logData Is Nothing Then Exit Sub
         Try
-            Clipboard.SetText(s, TextDataFormat.Text)
+            Clipboard.SetText(logData, TextDataFormat.Text)
         Catch ex As Exception
             MessageBox.Show("There was an error accessing the clipboard." & vbCrLf &
                             "Please try again." & vbCrLf & vbCrLf & _
