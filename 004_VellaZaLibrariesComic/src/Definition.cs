@@ -25,7 +25,7 @@ namespace VellaZa.Libraries.Comic
     public class Definition
     {
         //The parent Comic class that owns this comic definition
-        private Comics _Parent;
+        private Comics _parent;
 
         private string _lastError;
 
@@ -80,11 +80,11 @@ namespace VellaZa.Libraries.Comic
         {
             get
             {
-                return _Parent;
+                return _parent;
             }
             set
             {
-                _Parent = value;
+                _parent = value;
             }
         }
 
@@ -149,10 +149,10 @@ namespace VellaZa.Libraries.Comic
                 _version = value;
                 // Parent must already be set here, or this throws. The matching version record is
                 // found by comic name and updated with the new value.
-                var a = Parent.GetVersionByName(_name);
-                if (a != null)
+                var version = Parent.GetVersionByName(_name);
+                if (version != null)
                 {
-                    a.ComicVersion = value;
+                    version.ComicVersion = value;
                 }
 
             }
@@ -646,10 +646,10 @@ namespace VellaZa.Libraries.Comic
                 _isFavourite = value;
                 // This keeps the favourite flag in step with the parent's version record for this
                 // name. It needs Parent to be set.
-                var a = Parent.GetVersionByName(_name);
-                if (a != null)
+                var version = Parent.GetVersionByName(_name);
+                if (version != null)
                 {
-                    a.IsFavourite = value;
+                    version.IsFavourite = value;
                 }
             }
         }
