@@ -1047,7 +1047,7 @@ namespace VellaZa.Libraries.Comic
 
             // This block runs only when the index parses to a number above zero, or is "first" or
             // "last". Otherwise the method reports no match.
-            if (matchedComics.Count > 0 && matchedComics is not null && matchedComics.Count > 0 && (Conversion.Val(_comicImageIndex) > 0d || _comicImageIndex.ToLower() is "first" or "last"))
+            if (matchedComics.Count > 0 && (Conversion.Val(_comicImageIndex) > 0d || _comicImageIndex.ToLower() is "first" or "last"))
             {
                 int useIndex = checked((int)Math.Round(Conversion.Val(_comicImageIndex)));
                 ComicItem tempComic = null;
@@ -1299,7 +1299,7 @@ namespace VellaZa.Libraries.Comic
                 return null;
             }
 
-            if (matchedComics.Count > 0 && matchedComics is not null && matchedComics.Count > 0 && Conversion.Val(_comicImageIndex) > 0d)
+            if (matchedComics.Count > 0 && Conversion.Val(_comicImageIndex) > 0d)
             {
                 int useIndex = checked((int)Math.Round(Conversion.Val(_comicImageIndex)));
                 ComicItem tempComic = null;
@@ -1429,7 +1429,7 @@ namespace VellaZa.Libraries.Comic
                 }
             }
 
-            if (matchedComics.Count > 0 && matchedComics is not null && matchedComics.Count > 0 && Conversion.Val(_comicImageIndex) > 0d)
+            if (matchedComics.Count > 0 && Conversion.Val(_comicImageIndex) > 0d)
             {
                 int useIndex = checked((int)Math.Round(Conversion.Val(_comicImageIndex)));
                 ComicItem tempComic = null;
@@ -1759,10 +1759,8 @@ namespace VellaZa.Libraries.Comic
             //go up path
             if (GoUpPath > 0)
             {
-                int i, loopTo;
                 string goUpPath;
-                loopTo = GoUpPath;
-                for (i = 1; i <= loopTo; i++)
+                for (int i = 1; i <= GoUpPath; i++)
                 {
                     goUpPath = Path.GetLastPath(url);
                     if (goUpPath is not null && goUpPath.Length > 0)
@@ -2311,8 +2309,7 @@ namespace VellaZa.Libraries.Comic
 
             public void EventDownloadStarting(Uri uri, string localFileName, WebResponse webResponse)
             {
-                DownloadStartingEventHandler downloadStartingEventHandler = DownloadStarting;
-                downloadStartingEventHandler?.Invoke(uri, localFileName, webResponse);
+                DownloadStarting?.Invoke(uri, localFileName, webResponse);
             }
 
             /// <summary>
@@ -2323,8 +2320,7 @@ namespace VellaZa.Libraries.Comic
 
             public void EventDownloadPercentage(Definition definition, Uri uri, string localFileName, long bytesRead)
             {
-                DownloadPercentageEventHandler downloadPercentageEventHandler = DownloadPercentage;
-                downloadPercentageEventHandler?.Invoke(definition, uri, localFileName, bytesRead);
+                DownloadPercentage?.Invoke(definition, uri, localFileName, bytesRead);
             }
 
             public delegate void DownloadPercentageEventHandler(Definition definition, Uri uri, string localFileName, long bytesRead);
