@@ -1,6 +1,4 @@
-Imports System.Drawing
 Imports System.Drawing.Imaging
-Imports System.Windows.Forms
 
 Namespace Utility.Drawing
 Public Class Imaging

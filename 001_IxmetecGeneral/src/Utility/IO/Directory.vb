@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.ComponentModel
 
 Namespace Utility.IO
 Public Class Directory
@@ -381,20 +380,20 @@ Public Class Directory
     Public Shared Function GetDirectories(ByVal path As String, ByVal returnFullPath As Boolean, ByVal searchPattern As String, ByVal searchOption As SearchOption) As List(Of String)
         If Not Exists(path) Then Return Nothing
         Dim dirs() As String = {""}
-        Dim fileList As New List(Of String)
+        Dim dirList As New List(Of String)
         Try
             dirs = System.IO.Directory.GetDirectories(path, searchPattern, searchOption)
         Catch ex As Exception
             Return Nothing
         End Try
-        For Each file As String In dirs
+        For Each dir As String In dirs
             If returnFullPath Then
-                If Not fileList.Contains(file) Then fileList.Add(file)
+                If Not dirList.Contains(dir) Then dirList.Add(dir)
             Else
-                If Not fileList.Contains(file) Then fileList.Add(IO.Path.GetLastPath(file))
+                If Not dirList.Contains(dir) Then dirList.Add(IO.Path.GetLastPath(dir))
             End If
         Next
-        Return fileList
+        Return dirList
     End Function
 End Class
 End Namespace

@@ -1,4 +1,3 @@
-Imports System.Windows.Forms
 Namespace Utility.Windows
 
     Public Class Forms
@@ -11,7 +10,7 @@ Namespace Utility.Windows
 
             If OSFeature.IsPresent(SystemParameter.DropShadow) Then
                 returnValue.ClassStyle = &H20808
-                returnValue.Style = CType(&H84000000, Integer)
+                returnValue.Style = &H84000000
                 returnValue.ExStyle = &H88
             End If
 
