@@ -500,7 +500,7 @@ Namespace Forms
                 msg &= ControlChars.NewLine & "   Language: " & Comic.Language
                 msg &= ControlChars.NewLine & "   Publisher: " & Comic.PublisherUrl
                 ' Archive support is reported when either redirect URL is set.
-                msg &= ControlChars.NewLine & "   Archive Support: " & CBool(((Comic.PreviousRedirectUrl.Length > 0) OrElse (Comic.NextRedirectUrl.Length > 0))).ToString
+                msg &= ControlChars.NewLine & "   Archive Support: " & ((Comic.PreviousRedirectUrl.Length > 0) OrElse (Comic.NextRedirectUrl.Length > 0)).ToString
                 msg &= ControlChars.NewLine & "   Used Space: " & spaceIdMsg & ControlChars.NewLine
 
                 msg &= ControlChars.NewLine & "Comic Flags"

@@ -343,10 +343,7 @@ Partial Friend Class Main
 		Comics.Archive.DisplayNext()
 	End Sub
 
-	''' <summary>
-	''' Wired to mnuGoLast through Handles, whatever the method name says.
-	''' </summary>
-	Private Sub mnuGoLeft_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuGoLast.Click
+	Private Sub mnuGoLast_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuGoLast.Click
 		Comics.Archive.DisplayLastComic()
 	End Sub
 
@@ -475,7 +472,7 @@ Partial Friend Class Main
 		ctxComics_Report_Ended.Enabled = selectedIsComic
 	End Sub
 
-	Private Sub ctxComics_MarkAsFavourite_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ctxComics_ToggleFavourite.Click
+	Private Sub ctxComics_ToggleFavourite_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ctxComics_ToggleFavourite.Click
 		If lvwComics.SelectedItems.Count = 0 Then
 			Exit Sub
 		End If

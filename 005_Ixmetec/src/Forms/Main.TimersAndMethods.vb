@@ -176,7 +176,7 @@ Partial Class Main
         End If
     End Sub
 
-    Private c As Integer
+    Private SystrayIconState As Integer
     ''' <summary>
     ''' The timer switches itself off on every tick, so each enable gives exactly one toggle of the
     ''' tray icon.
@@ -185,16 +185,16 @@ Partial Class Main
         tmrComicUpdatesAvailable.Enabled = False
         If [Common].Settings.OsPlatform = Enumeration.OsPlatform.MacOSX Then Exit Sub
 
-        Select Case c
+        Select Case SystrayIconState
             Case 0
-                c = 1
+                SystrayIconState = 1
             Case Else
-                c = 0
+                SystrayIconState = 0
         End Select
 
-        ' c alternates 0, 1, 0 and is cast straight to SystrayIcon. This relies on that enum
-        ' having members with the values 0 and 1.
-        [Common].Gui.DisplaySystrayIcon(CType(c, Enumeration.SystrayIcon), True)
+        ' SystrayIconState alternates 0, 1, 0 and is cast straight to SystrayIcon. This relies on
+        ' that enum having members with the values 0 and 1.
+        [Common].Gui.DisplaySystrayIcon(CType(SystrayIconState, Enumeration.SystrayIcon), True)
         Exit Sub
     End Sub
 
@@ -550,10 +550,10 @@ Partial Class Main
         ' reads the selection itself.
         Dim lvItem As ListViewItem = lvwComics.SelectedItems(0)
 
-        Dim DownloadTread As New Thread(AddressOf doDownloadPreviousComicItem) With {.Name = "Comic Downloader"}
+        Dim DownloadThread As New Thread(AddressOf doDownloadPreviousComicItem) With {.Name = "Comic Downloader"}
         ' As a background thread, the download does not keep the process alive on exit.
-        DownloadTread.IsBackground = True
-        DownloadTread.Start(lvItem)
+        DownloadThread.IsBackground = True
+        DownloadThread.Start(lvItem)
     End Sub
     Private Sub doDownloadPreviousComicItem(lvItem As ListViewItem)
         ' This runs on the "Comic Downloader" worker thread. It needs a stored version, since the
@@ -610,9 +610,9 @@ Partial Class Main
 
         Dim lvItem As ListViewItem = lvwComics.SelectedItems(0)
 
-        Dim DownloadTread As New Thread(AddressOf doDownloadNextComicItem) With {.Name = "Comic Downloader"}
-        DownloadTread.IsBackground = True
-        DownloadTread.Start(lvItem)
+        Dim DownloadThread As New Thread(AddressOf doDownloadNextComicItem) With {.Name = "Comic Downloader"}
+        DownloadThread.IsBackground = True
+        DownloadThread.Start(lvItem)
     End Sub
 
 #End Region

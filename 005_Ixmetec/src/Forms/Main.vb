@@ -2,8 +2,6 @@ Imports System.Net.Sockets
 Imports System.ComponentModel
 Imports System.Threading
 
-Imports VellaZa.Comic
-
 Namespace Forms
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
 Partial Friend Class Main
