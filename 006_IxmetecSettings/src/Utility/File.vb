@@ -15,10 +15,7 @@ Friend Class File
         Try
             Dim info As FileInfo = New FileInfo(fileName)
 
-            Dim fileExists As Boolean = info.Exists
-            info = Nothing
-
-            Return fileExists
+            Return info.Exists
         Catch ex As Exception
             Return False
         End Try

@@ -55,7 +55,7 @@ Friend Class Xml
             Using objWriter As XmlTextWriter = New XmlTextWriter(tempFileName, Global.System.Text.Encoding.UTF8)
                 objWriter.Formatting = Formatting.Indented
                 objWriter.Indentation = 1
-                objWriter.IndentChar = Chr(9)
+                objWriter.IndentChar = ControlChars.Tab
 
                 xs.Serialize(objWriter, objectToSave)
             End Using
