@@ -1,5 +1,4 @@
 Imports [Module].Settings.Forms
-Imports Ixmetec.Utility
 Imports System.Security.Permissions
 
 ''' <summary>
