@@ -1,9 +1,6 @@
 Imports Ixmetec.Common
-Imports Ixmetec.Common.MyCore
 Imports Ixmetec.Common.Gui
 Imports Ixmetec.Common.Forms
-Imports Ixmetec.Common.StringStatic
-Imports Ixmetec.Common.Convert
 Imports VellaZa.Libraries.Comic
 Imports System.IO.Path
 Imports Ixmetec.Enumeration
@@ -55,11 +52,11 @@ Class Archive
 
             ' If no stored version is found, BookmarkedFilename keeps whatever value it already
             ' had.
-            Dim v As Version = Comic.Service.GetVersionByName(Comic.CurrentComic.Name)
+            Dim storedVersion As Version = Comic.Service.GetVersionByName(Comic.CurrentComic.Name)
 
-            If v IsNot Nothing Then
+            If storedVersion IsNot Nothing Then
                 ' Get the current version for bookmark and deleted references
-                ArchiveBrowser.BookmarkedFilename = v.BookmarkedStrip
+                ArchiveBrowser.BookmarkedFilename = storedVersion.BookmarkedStrip
 
             End If
 
@@ -201,8 +198,6 @@ Class Archive
         ' this value.
         CurrentFilename = fileName
         Comic.CurrentFilename = fileName
-
-        Dim previous As String = IO.Path.GetFileNameWithoutExtension(fileName)
 
         ' Control the navigation elements of the form based on the current archive list
         If List Is Nothing Then

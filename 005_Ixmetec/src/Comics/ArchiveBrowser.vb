@@ -58,11 +58,11 @@ Namespace Comics
             ' and replaces the value set above. The toolbar shows only if archiving is allowed for
             ' this comic and a previous URL exists.
             If Comic.CurrentComic IsNot Nothing Then
-                Dim OK As Boolean = True
-                If Common.Settings.Main.ArchiveComics = Enumeration.ArchiveComicsType.None Then OK = False
-                If Common.Settings.Main.ArchiveComics = Enumeration.ArchiveComicsType.Favourites AndAlso Comic.CurrentComic.IsFavourite = False Then OK = False
-                If Comic.CurrentComic.PreviousRedirectUrl.Length = 0 AndAlso Comic.CurrentComic.PreviousComicUrl.Length = 0 Then OK = False
-                Common.Forms.ArchiveBrowser.tbrWebArchive.Visible = OK
+                Dim showWebArchive As Boolean = True
+                If Common.Settings.Main.ArchiveComics = Enumeration.ArchiveComicsType.None Then showWebArchive = False
+                If Common.Settings.Main.ArchiveComics = Enumeration.ArchiveComicsType.Favourites AndAlso Comic.CurrentComic.IsFavourite = False Then showWebArchive = False
+                If Comic.CurrentComic.PreviousRedirectUrl.Length = 0 AndAlso Comic.CurrentComic.PreviousComicUrl.Length = 0 Then showWebArchive = False
+                Common.Forms.ArchiveBrowser.tbrWebArchive.Visible = showWebArchive
             End If
 
             '   Add the files from the current comic
@@ -88,19 +88,18 @@ Namespace Comics
                     Dim item As New System.Windows.Forms.ListViewItem(System.IO.Path.GetFileNameWithoutExtension(filename))
                     item.Tag = filename
 
-                    Dim i As System.Windows.Forms.ListViewItem = item
                     ' The match is an exact, case-sensitive string comparison. If several entries
                     ' match, the last one becomes selectItem.
                     If version IsNot Nothing AndAlso version.BookmarkedStrip IsNot Nothing AndAlso version.BookmarkedStrip = filename Then
                         '   The bookmark for this comic
-                        i.Font = BookmarkedFont
-                        i.ForeColor = BookmarkedFontColour
+                        item.Font = BookmarkedFont
+                        item.ForeColor = BookmarkedFontColour
                         BookmarkedFilename = filename
-                        selectItem = i
+                        selectItem = item
                     End If
 
                     '   Add to listview
-                    Common.Forms.ArchiveBrowser.lvwComics.Items.Add(i)
+                    Common.Forms.ArchiveBrowser.lvwComics.Items.Add(item)
                 Next
 
                 '   Select bookmark
@@ -147,18 +146,18 @@ Namespace Comics
             If Archive.List IsNot Nothing Then
                 ' The index into Archive.List is used directly on lvwComics.Items, so both lists
                 ' must hold the same files in the same order.
-                Dim selectItem As Integer = Archive.List.IndexOf(fileName)
-                If selectItem = -1 Then Exit Sub        '   Stops Exception: Argument exception if the File is not in the List
+                Dim selectIndex As Integer = Archive.List.IndexOf(fileName)
+                If selectIndex = -1 Then Exit Sub        '   Stops Exception: Argument exception if the File is not in the List
                 ' Exits if the list view holds fewer items than the archive list.
-                If (selectItem >= Common.Forms.ArchiveBrowser.lvwComics.Items.Count) Then Exit Sub
+                If (selectIndex >= Common.Forms.ArchiveBrowser.lvwComics.Items.Count) Then Exit Sub
 
                 ' UserFired is False only while this selection is made and is set back to True
                 ' afterwards.
                 Common.Forms.ArchiveBrowser.UserFired = False
                 Common.Forms.ArchiveBrowser.lvwComics.SelectedItems.Clear()
-                Common.Forms.ArchiveBrowser.lvwComics.Items(selectItem).Selected = True
-                Common.Forms.ArchiveBrowser.lvwComics.Items(selectItem).Focused = True
-                Common.Forms.ArchiveBrowser.lvwComics.Items(selectItem).EnsureVisible()
+                Common.Forms.ArchiveBrowser.lvwComics.Items(selectIndex).Selected = True
+                Common.Forms.ArchiveBrowser.lvwComics.Items(selectIndex).Focused = True
+                Common.Forms.ArchiveBrowser.lvwComics.Items(selectIndex).EnsureVisible()
                 Common.Forms.ArchiveBrowser.UserFired = True
             End If
         End Sub
@@ -211,8 +210,8 @@ Namespace Comics
             If (Common.Forms.ArchiveBrowser Is Nothing) Then Exit Sub
 
             If Common.Forms.ArchiveBrowser.InvokeRequired Then
-                Dim stop2 As New StopAutomatedPreviousComicDownloadCB(AddressOf StopAutomatedPreviousComicDownload)
-                Common.Forms.ArchiveBrowser.Invoke(stop2)
+                Dim callback As New StopAutomatedPreviousComicDownloadCB(AddressOf StopAutomatedPreviousComicDownload)
+                Common.Forms.ArchiveBrowser.Invoke(callback)
                 Exit Sub
             End If
 
@@ -257,16 +256,16 @@ Namespace Comics
         ''' </summary>
         Private Shared Sub SortComics(ByVal files As List(Of String))
             Dim fi As System.IO.FileInfo = Nothing
-            Dim date1 As Date = DateTime.Now
+            Dim creationTime As Date = DateTime.Now
             Dim ts As New TimeSpan(1, 0, 0)
             For Each s As String In files
                 If Helpers.IO.FileExists(s) Then
                     fi = New System.IO.FileInfo(s)
                     If fi IsNot Nothing Then
-                        date1 = date1.Subtract(ts)
-                        fi.CreationTime = date1
+                        creationTime = creationTime.Subtract(ts)
+                        fi.CreationTime = creationTime
                         ' Mono keeps no creation time on Linux and reads it from the write time.
-                        fi.LastWriteTime = date1
+                        fi.LastWriteTime = creationTime
                         fi = Nothing
                     End If
                 End If

@@ -81,8 +81,8 @@ Namespace Comics
 		''' </summary>
 		Friend Shared Sub SelectNextNewComic(ByVal autoDownload As Boolean)
 			If Common.Forms.Main.InvokeRequired Then
-				Dim Call1 As New SelectNextNewComicCB(AddressOf SelectNextNewComic)
-				Common.Forms.Main.Invoke(Call1, New Object() {autoDownload})
+				Dim d As New SelectNextNewComicCB(AddressOf SelectNextNewComic)
+				Common.Forms.Main.Invoke(d, New Object() {autoDownload})
 				Exit Sub
 			End If
 
@@ -298,10 +298,10 @@ Namespace Comics
 			' The file sits beside the image, and the key is the name without its extension. For
 			' C:\Comics\Strip\0042.png, the file is C:\Comics\Strip\!AltText.xml and the key is
 			' 0042.
-			Dim comicFolder As String = Path.Combine(Path.GetDirectoryName(comicImageFileName), "!AltText.xml")
+			Dim altTextFile As String = Path.Combine(Path.GetDirectoryName(comicImageFileName), "!AltText.xml")
 			Dim comicFilename As String = Path.GetFileNameWithoutExtension(comicImageFileName)
 
-			altList = Helpers.Xml.Load(Of List(Of AltItem))(comicFolder)
+			altList = Helpers.Xml.Load(Of List(Of AltItem))(altTextFile)
 			If altList Is Nothing Then altList = New List(Of AltItem)
 
 			For Each alt As AltItem In altList
@@ -322,7 +322,7 @@ Namespace Comics
 			altList.Add(newSelectedAlt)
 
 			' Save the updated alt text details for restoration when the selected comic changes
-			Helpers.Xml.Save(altList, comicFolder)
+			Helpers.Xml.Save(altList, altTextFile)
 		End Sub
 #End Region
 

@@ -38,9 +38,8 @@ Namespace Comics
             Update.StopPressed = False
 
             ' Run comic downloading on a separate thread.
-            Dim thread As New Thread(AddressOf doDownloadSelectedComic)
-            thread.Name = "Comic Downloader"
-            threadDownloadComic = thread
+            threadDownloadComic = New Thread(AddressOf doDownloadSelectedComic)
+            threadDownloadComic.Name = "Comic Downloader"
             ' A background thread does not keep the process alive after the main form closes.
             threadDownloadComic.IsBackground = True
             threadDownloadComic.Start(pars)

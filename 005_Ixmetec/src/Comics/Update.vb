@@ -62,9 +62,6 @@ Namespace Comics
                 Common.Gui.EnableMenuItem(Common.Forms.Main.mnuHelp_CheckForApplicationUpdates, False)
                 Common.Gui.EnableMenuItem(Common.Forms.Main.ctxComics_CheckForUpdate, False)
                 Common.Gui.EnableMenuItem(Common.Forms.Main.ctxSystray_CheckForComicUpdates, False)
-                Dim arrayOfListItems As New List(Of ListViewItem)
-                Dim arrayOfListItems2 As New List(Of ListViewItem)
-                Dim arrayOfListItems3 As New List(Of ListViewItem)
                 Dim loopCounter As Integer = 0
                 ' Creates UpdateCheckerThreads threads up front. Only those that receive items are
                 ' started.
