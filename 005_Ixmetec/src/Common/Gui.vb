@@ -434,8 +434,8 @@ Namespace Common
             Dim imageWidth As Integer = Forms.Main.picComic.Image.Width
             Dim imageHeight As Integer = Forms.Main.picComic.Image.Height
 
-            Dim container_Width As Integer = Forms.Main.panelContainer.Width
-            Dim container_Height As Integer = Forms.Main.panelContainer.Height
+            Dim containerWidth As Integer = Forms.Main.panelContainer.Width
+            Dim containerHeight As Integer = Forms.Main.panelContainer.Height
 
             Select Case Settings.Main.ComicImagePosition
                 Case Enumeration.ImagePosition.TopLeft
@@ -444,28 +444,28 @@ Namespace Common
                 Case Enumeration.ImagePosition.MiddleCentre
                     ' Centring uses integer division on each axis. A 500 pixel image in an 800
                     ' pixel panel gets left = 400 - 250 = 150.
-                    If imageWidth <= container_Width Then
-                        left = container_Width \ 2 - imageWidth \ 2
+                    If imageWidth <= containerWidth Then
+                        left = containerWidth \ 2 - imageWidth \ 2
                     End If
 
-                    If imageHeight <= container_Height Then
-                        top = container_Height \ 2 - imageHeight \ 2
+                    If imageHeight <= containerHeight Then
+                        top = containerHeight \ 2 - imageHeight \ 2
                     End If
             End Select
 
             ' In fullscreen the oversize test below uses the form width, not the panel width. The
             ' centring above has already used the panel width.
             If IsFullscreen Then
-                container_Width = Forms.Main.Width
+                containerWidth = Forms.Main.Width
             End If
 
             ' An axis larger than its container is pinned to 0, so scrolling starts from the
             ' image's top-left corner.
-            If imageWidth > container_Width Then
+            If imageWidth > containerWidth Then
                 left = 0
             End If
 
-            If imageHeight > container_Height Then
+            If imageHeight > containerHeight Then
                 top = 0
             End If
 

@@ -29,7 +29,7 @@ Namespace Helpers
         Private _decompressionDestination As String = ""
 
         Private _archiver As ArchiveType = ArchiveType.SevenZip
-        Private _ArchiverExecutable As String = ""
+        Private _archiverExecutable As String = ""
         ''' <summary>
         ''' Passed through as -mx=N with no range check.
         ''' </summary>
@@ -124,10 +124,10 @@ Namespace Helpers
 
         <Browsable(True), Description(""), Category(""), DefaultValue("")> Friend Property ArchiverExecutable() As String
             Get
-                Return _ArchiverExecutable
+                Return _archiverExecutable
             End Get
             Set(ByVal value As String)
-                _ArchiverExecutable = value
+                _archiverExecutable = value
             End Set
         End Property
 
@@ -266,13 +266,13 @@ Namespace Helpers
             'Process Archival & Monitor Progress
             archiverProcess = Process.Start(shell)
 
-            Dim strErr As StreamReader = archiverProcess.StandardError
-            Dim strOut As StreamReader = archiverProcess.StandardOutput
+            Dim errorReader As StreamReader = archiverProcess.StandardError
+            Dim outputReader As StreamReader = archiverProcess.StandardOutput
 
             ' Both streams are fully read before the wait, so LastOutput and LastError hold
             ' everything the tool printed. Standard error is read alongside, so neither pipe fills.
-            Dim errRead As Task(Of String) = strErr.ReadToEndAsync()
-            _lastOutput = strOut.ReadToEnd()
+            Dim errRead As Task(Of String) = errorReader.ReadToEndAsync()
+            _lastOutput = outputReader.ReadToEnd()
             _lastError = errRead.Result
 
             If Not (archiverProcess Is Nothing) Then

@@ -16,8 +16,7 @@ Namespace Helpers
         ''' </summary>
         Friend Shared Function SendRequest(server As String, request As String, Optional Referrer As String = "VellaZa.Network.HTTP") As String
             Dim myStreamWriter As StreamWriter = Nothing
-            Dim sData As String = request
-            Dim sResult As String = ""
+            Dim result As String = ""
             'resulting string
             Dim myReader As StreamReader
 
@@ -36,7 +35,7 @@ Namespace Helpers
             myWebRequest.Referer = Referrer
             ' ContentLength is set from the character count. It equals the byte count only when
             ' the body is plain ASCII, such as already url-encoded text.
-            myWebRequest.ContentLength = sData.Length
+            myWebRequest.ContentLength = request.Length
             myWebRequest.ContentType = "application/x-www-form-urlencoded"
             myWebRequest.UserAgent = myWebRequest.Referer
 
@@ -45,7 +44,7 @@ Namespace Helpers
             Try
                 myStreamWriter = New StreamWriter(myWebRequest.GetRequestStream())
                 'stream the post data to the API
-                myStreamWriter.Write(sData)
+                myStreamWriter.Write(request)
 
             Catch e As Exception
                 If myStreamWriter IsNot Nothing Then
@@ -69,17 +68,17 @@ Namespace Helpers
 
             'read through the response if there is one
             If myReader.Peek() > 0 Then
-                ' An empty response body leaves sResult as "".
-                sResult = myReader.ReadToEnd()
+                ' An empty response body leaves result as "".
+                result = myReader.ReadToEnd()
             End If
 
-            If sResult Is Nothing Then
-                sResult = ""
+            If result Is Nothing Then
+                result = ""
             End If
 
             myReader.Close()
             myWebResponse.Close()
-            Return sResult
+            Return result
         End Function
     End Class
 

@@ -11,14 +11,14 @@ Namespace Helpers
 		Friend Shared Function ValidateFileName(fileName As String) As String
 			If fileName Is Nothing Then Return Nothing
 			If fileName.Length = 0 Then Return ""
-			Dim c() As Char = System.IO.Path.GetInvalidFileNameChars
-			Dim sNewFilename As String = fileName
-			For Each cInvalid As Char In c
-				If sNewFilename.IndexOf(cInvalid) <> -1 Then
-					sNewFilename = sNewFilename.Replace(cInvalid, "")
+			Dim invalidChars() As Char = System.IO.Path.GetInvalidFileNameChars
+			Dim newFilename As String = fileName
+			For Each invalidChar As Char In invalidChars
+				If newFilename.IndexOf(invalidChar) <> -1 Then
+					newFilename = newFilename.Replace(invalidChar, "")
 				End If
 			Next
-			Return sNewFilename
+			Return newFilename
 		End Function
 
 		'Directory
@@ -47,10 +47,7 @@ Namespace Helpers
 			If fileName Is Nothing OrElse fileName.Length = 0 Then Return False
 			' FileInfo throws on malformed paths; those report False.
 			Try
-				Dim fi As New FileInfo(fileName)
-				Dim exists As Boolean = fi.Exists
-				fi = Nothing
-				Return exists
+				Return New FileInfo(fileName).Exists
 			Catch ex As Exception
 				Return False
 			End Try
@@ -77,10 +74,7 @@ Namespace Helpers
 			If fileName Is Nothing OrElse fileName.Length = 0 Then Return 0
 			If Not FileExists(fileName) Then Return 0
 			Try
-				Dim fi As New FileInfo(fileName)
-				Dim length As Long = fi.Length
-				fi = Nothing
-				Return length
+				Return New FileInfo(fileName).Length
 			Catch ex As Exception
 				Return 0
 			End Try
@@ -238,19 +232,18 @@ Namespace Helpers
 			If Not comic.IsCustom Then path = Common.Locations.File.Comics
 			Dim lines() As String = FileToStringArray(path, False)
 			If lines IsNot Nothing AndAlso lines.Length > 0 Then
-				Dim c() As Char = {ControlChars.Tab, " "c}
+				Dim trimChars() As Char = {ControlChars.Tab, " "c}
 				' The URL-encoded name is tried first. Only if no line matches is the plain name
 				' tried below, so an encoded match wins.
-				Dim cName As String = Utility.String.UrlEncode(comic.Name)
+				Dim encodedName As String = Utility.String.UrlEncode(comic.Name)
 				For Each line As String In lines
-					If line.Contains("""" & cName & """") Then Return line.Trim(c)
+					If line.Contains("""" & encodedName & """") Then Return line.Trim(trimChars)
 				Next
 			End If
 			If lines IsNot Nothing AndAlso lines.Length > 0 Then
-				Dim c() As Char = {ControlChars.Tab, " "c}
-				Dim cName As String = comic.Name
+				Dim trimChars() As Char = {ControlChars.Tab, " "c}
 				For Each line As String In lines
-					If line.Contains("""" & cName & """") Then Return line.Trim(c)
+					If line.Contains("""" & comic.Name & """") Then Return line.Trim(trimChars)
 				Next
 			End If
 			Return Nothing

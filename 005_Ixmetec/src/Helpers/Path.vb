@@ -402,9 +402,7 @@ Namespace Helpers
             ' Next excludes its upper bound, so the value lies in 100000000..999999998, which
             ' formats as 7 or 8 uppercase hex digits (5F5E100 to 3B9AC9FE). Only a name is
             ' produced: no directory is added and nothing checks that the name is unused.
-            Dim name As String = generator.Next(100000000, 999999999).ToString("X") & extension
-
-            Return name
+            Return generator.Next(100000000, 999999999).ToString("X") & extension
 
         End Function
 
@@ -453,23 +451,22 @@ Namespace Helpers
             Dim al As New ArrayList
             For i As Integer = 0 To allPatterns.Length - 1
                 Dim listing() As String = System.IO.Directory.GetFiles(path, allPatterns(i), searchOption)
-                For discrete As Integer = 0 To listing.Length - 1
+                For j As Integer = 0 To listing.Length - 1
                     Try
                         ' For a three-letter extension pattern, Directory.GetFiles also matches
                         ' longer extensions ("*.cbz" also returns "x.cbzx"), so the name must end
                         ' with the pattern's own extension. A pattern without a dot makes
                         ' Substring throw, and the catch then adds the file unfiltered; ".*" takes
                         ' any extension.
-                        If allPatterns(i).EndsWith(".*") OrElse listing(discrete).EndsWith(allPatterns(i).Substring(allPatterns(i).LastIndexOf(".", System.StringComparison.OrdinalIgnoreCase)), System.StringComparison.OrdinalIgnoreCase) Then
+                        If allPatterns(i).EndsWith(".*") OrElse listing(j).EndsWith(allPatterns(i).Substring(allPatterns(i).LastIndexOf(".", System.StringComparison.OrdinalIgnoreCase)), System.StringComparison.OrdinalIgnoreCase) Then
                             Dim item As New System.Windows.Forms.ListViewItem
-                            item.Text = System.IO.Path.GetFileName(listing(discrete))
+                            item.Text = System.IO.Path.GetFileName(listing(j))
                             item.Tag = "FILE"
                             al.Add(item)
                         End If
                     Catch ex As Exception
                         Dim item As New System.Windows.Forms.ListViewItem
-                        item = New System.Windows.Forms.ListViewItem
-                        item.Text = System.IO.Path.GetFileName(listing(discrete))
+                        item.Text = System.IO.Path.GetFileName(listing(j))
                         item.Tag = "FILE"
                         al.Add(item)
                     End Try
@@ -497,18 +494,18 @@ Namespace Helpers
 
             For i As Integer = 0 To allPatterns.Length - 1
                 Dim listing() As String = System.IO.Directory.GetFiles(path, allPatterns(i), searchOption)
-                For discrete As Integer = 0 To listing.Length - 1
+                For j As Integer = 0 To listing.Length - 1
                     ' Keeps only paths that contain a dot after the first character and whose file
                     ' name matches the pattern under VB Like, ignoring case as the search does on
                     ' Windows. This also rejects the longer-extension matches that
                     ' Directory.GetFiles returns for three-letter extensions. Results follow
                     ' pattern order.
-                    If listing(discrete).LastIndexOf(".", System.StringComparison.CurrentCultureIgnoreCase) > 0 AndAlso _
-                        (System.IO.Path.GetFileName(listing(discrete)).ToLower() Like allPatterns(i).ToLower()) Then
+                    If listing(j).LastIndexOf(".", System.StringComparison.CurrentCultureIgnoreCase) > 0 AndAlso _
+                        (System.IO.Path.GetFileName(listing(j)).ToLower() Like allPatterns(i).ToLower()) Then
                         If returnFullPath Then
-                            al.Add(listing(discrete))
+                            al.Add(listing(j))
                         Else
-                            al.Add(System.IO.Path.GetFileName(listing(discrete)))
+                            al.Add(System.IO.Path.GetFileName(listing(j)))
                         End If
                     End If
                 Next
@@ -763,8 +760,8 @@ Namespace Helpers
 
             ' The scan is depth-first: a directory's own files are added before anything from its
             ' subdirectories.
-            For Each _file As String In files
-                entries.Add(_file)
+            For Each file As String In files
+                entries.Add(file)
             Next
 
             ' This listing is not guarded, so a failure here reaches the caller. The pattern

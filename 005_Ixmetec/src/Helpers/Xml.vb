@@ -11,19 +11,19 @@ Namespace Helpers
         ''' </summary>
         Friend Shared Function Load(Of T)(ByVal fileName As String) As T
             If Not System.IO.File.Exists(fileName) Then Return Nothing
-            Dim x As XmlSerializer
+            Dim serializer As XmlSerializer
             Try
-                x = New XmlSerializer(GetType(T))
+                serializer = New XmlSerializer(GetType(T))
             Catch ex As Exception
 
                 Throw New Exception(ex.Message, ex)
             End Try
             Try
-                Using xr As New XmlTextReader(fileName)
+                Using reader As New XmlTextReader(fileName)
                     ' With no resolver, external DTDs and entities named in the file are not
                     ' fetched.
-                    xr.XmlResolver = Nothing
-                    Return x.Deserialize(xr)
+                    reader.XmlResolver = Nothing
+                    Return serializer.Deserialize(reader)
                 End Using
             Catch
                 Return Nothing
