@@ -123,10 +123,10 @@ Public Class Startup
             If argument.Length > 0 Then
                 ' Only the text before the first '=' is compared, and it is case-sensitive:
                 ' "-delay=3" returns "3".
-                Dim arg As String() = argument.Split("="c)
-                If arg.Length > 0 Then
-                    Select Case arg(0)
-                        Case "-delay" : If arg.Length > 1 Then Return arg(1)
+                Dim parts As String() = argument.Split("="c)
+                If parts.Length > 0 Then
+                    Select Case parts(0)
+                        Case "-delay" : If parts.Length > 1 Then Return parts(1)
                     End Select
                 End If
             End If

@@ -27,9 +27,9 @@ Friend Class Forms
     End Sub
 
     Friend Shared Sub ShowImportDirectory(ByVal directory As String)
-        Dim out As New Ixmetec.Forms.ImportDirectory(directory)
-        out.ShowDialog(Main)
-        out.Dispose()
+        Dim dialog As New Ixmetec.Forms.ImportDirectory(directory)
+        dialog.ShowDialog(Main)
+        dialog.Dispose()
     End Sub
     Friend Shared Sub ShowLog()
         ' Close does not clear Log here, so reopening needs it reset to Nothing elsewhere.
