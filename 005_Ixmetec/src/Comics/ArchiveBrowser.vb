@@ -258,9 +258,9 @@ Namespace Comics
             Dim fi As System.IO.FileInfo = Nothing
             Dim creationTime As Date = DateTime.Now
             Dim ts As New TimeSpan(1, 0, 0)
-            For Each s As String In files
-                If Helpers.IO.FileExists(s) Then
-                    fi = New System.IO.FileInfo(s)
+            For Each fileName As String In files
+                If Helpers.IO.FileExists(fileName) Then
+                    fi = New System.IO.FileInfo(fileName)
                     If fi IsNot Nothing Then
                         creationTime = creationTime.Subtract(ts)
                         fi.CreationTime = creationTime

@@ -10,17 +10,17 @@ Class Keyboard
     Friend Shared Sub HandleInput(ByVal e As System.Windows.Forms.KeyEventArgs)
         ' Every enabled item bound to the pressed key runs, so two items with the same keys both
         ' fire.
-        For Each i In Settings.User.Input.Items
+        For Each item In Settings.User.Input.Items
             ' An Action equal to its type's default value counts as unset, and the item is
             ' skipped.
-            If i.Key = e.KeyCode AndAlso i.Enabled AndAlso i.Action <> Nothing Then
+            If item.Key = e.KeyCode AndAlso item.Enabled AndAlso item.Action <> Nothing Then
                 ' A modifier flag only requires that key to be held. Extra held modifiers don't
                 ' block a match, so Ctrl+Shift+N also triggers an item set to Ctrl+N.
-                If i.ModifierShift AndAlso Not e.Shift Then Continue For
-                If i.ModifierControl AndAlso Not e.Control Then Continue For
-                If i.ModifierAlt AndAlso Not e.Alt Then Continue For
+                If item.ModifierShift AndAlso Not e.Shift Then Continue For
+                If item.ModifierControl AndAlso Not e.Control Then Continue For
+                If item.ModifierAlt AndAlso Not e.Alt Then Continue For
 
-                PerformAction(i)
+                PerformAction(item)
             End If
         Next
     End Sub

@@ -137,9 +137,9 @@ Namespace Common
             ' apart.
             If Environment.OSVersion.Platform <> PlatformID.Unix Then Return
 
-            Dim os As New Global.System.Diagnostics.ProcessStartInfo("uname", "-a") With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardOutput = True}
+            Dim startInfo As New Global.System.Diagnostics.ProcessStartInfo("uname", "-a") With {.UseShellExecute = False, .CreateNoWindow = True, .RedirectStandardOutput = True}
             Try
-                Dim process As Global.System.Diagnostics.Process = Global.System.Diagnostics.Process.Start(os)
+                Dim process As Global.System.Diagnostics.Process = Global.System.Diagnostics.Process.Start(startInfo)
                 process.WaitForExit()
                 Dim kernel As String = process.StandardOutput.ReadToEnd
                 ' Any kernel name other than Darwin counts as Linux.

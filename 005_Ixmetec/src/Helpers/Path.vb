@@ -448,7 +448,7 @@ Namespace Helpers
             ' searched separately, so a file matching two patterns is listed twice. A missing path
             ' is not caught and throws.
             Dim allPatterns() As String = searchPattern.Split(";"c)
-            Dim al As New ArrayList
+            Dim items As New ArrayList
             For i As Integer = 0 To allPatterns.Length - 1
                 Dim listing() As String = System.IO.Directory.GetFiles(path, allPatterns(i), searchOption)
                 For j As Integer = 0 To listing.Length - 1
@@ -462,18 +462,18 @@ Namespace Helpers
                             Dim item As New System.Windows.Forms.ListViewItem
                             item.Text = System.IO.Path.GetFileName(listing(j))
                             item.Tag = "FILE"
-                            al.Add(item)
+                            items.Add(item)
                         End If
                     Catch ex As Exception
                         Dim item As New System.Windows.Forms.ListViewItem
                         item.Text = System.IO.Path.GetFileName(listing(j))
                         item.Tag = "FILE"
-                        al.Add(item)
+                        items.Add(item)
                     End Try
                 Next
             Next
 
-            Return CType(al.ToArray(GetType(System.Windows.Forms.ListViewItem)), System.Windows.Forms.ListViewItem())
+            Return CType(items.ToArray(GetType(System.Windows.Forms.ListViewItem)), System.Windows.Forms.ListViewItem())
 
         End Function
 
@@ -490,7 +490,7 @@ Namespace Helpers
             If Not System.IO.Directory.Exists(path) Then Return Nothing
 
             Dim allPatterns() As String = searchPattern.Split(";"c)
-            Dim al As New List(Of String)
+            Dim files As New List(Of String)
 
             For i As Integer = 0 To allPatterns.Length - 1
                 Dim listing() As String = System.IO.Directory.GetFiles(path, allPatterns(i), searchOption)
@@ -503,16 +503,16 @@ Namespace Helpers
                     If listing(j).LastIndexOf(".", System.StringComparison.CurrentCultureIgnoreCase) > 0 AndAlso _
                         (System.IO.Path.GetFileName(listing(j)).ToLower() Like allPatterns(i).ToLower()) Then
                         If returnFullPath Then
-                            al.Add(listing(j))
+                            files.Add(listing(j))
                         Else
-                            al.Add(System.IO.Path.GetFileName(listing(j)))
+                            files.Add(System.IO.Path.GetFileName(listing(j)))
                         End If
                     End If
                 Next
             Next
 
             ' put the list in the collection & return
-            Return al
+            Return files
 
         End Function
 
@@ -571,7 +571,7 @@ Namespace Helpers
 
             Dim allPatterns() As String = New String() {""}
             Dim allSubdirs() As String = allPatterns
-            Dim al As New List(Of String)
+            Dim directories As New List(Of String)
 
             Try
                 allSubdirs = System.IO.Directory.GetDirectories(path, searchPattern, searchOption)
@@ -583,13 +583,13 @@ Namespace Helpers
                 ' When returnFullPath is False, only the last segment of each subdirectory is
                 ' kept, so "C:\Comics\Batman" becomes "Batman".
                 If returnFullPath Then
-                    If Not al.Contains(subdir) Then al.Add(subdir)
+                    If Not directories.Contains(subdir) Then directories.Add(subdir)
                 Else
-                    If Not al.Contains(subdir) Then al.Add(GetLastPath(subdir))
+                    If Not directories.Contains(subdir) Then directories.Add(GetLastPath(subdir))
                 End If
             Next
 
-            Return al
+            Return directories
 
         End Function
 
