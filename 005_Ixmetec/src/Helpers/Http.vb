@@ -63,7 +63,7 @@ Namespace Helpers
             'Start the Web request
             myWebResponse = CType(myWebRequest.GetResponse(), HttpWebResponse)
 
-            'Start the Web request
+            'Read the Web response
             myReader = New StreamReader(myWebResponse.GetResponseStream())
 
             'read through the response if there is one
