@@ -1177,7 +1177,7 @@ namespace VellaZa.Libraries.Comic
                 else
                 {
                     string tempFilename = comic.DownloadedFile;
-                    //.tmp is Invalid for PredectImageFormat
+                    //.tmp is Invalid for GetImageFormatExtension
                     if (tempFilename.Contains("."))
                     {
                         tempFilename += ".jpg";
