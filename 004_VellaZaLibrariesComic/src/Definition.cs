@@ -891,15 +891,15 @@ namespace VellaZa.Libraries.Comic
                 throw new ArgumentException("Argument is null (Nothing in VB). This parameter needs to be the Comics object that owns this comic definition.", nameof(parentComics));
             }
 
-            parentComics.RaiseEventCheckingForUpdatedStarted(this);
+            parentComics.RaiseEventCheckingForUpdateStarted(this);
             ComicItem latestComicUrl;
 
             // An unknown comic gets a fresh Version object that is only compared against, never
             // stored. Its stored version is empty, so any non-empty result counts as new.
-            var ver = parentComics.GetVersionByName(_name);
-            if (ver is null)
+            var storedVersion = parentComics.GetVersionByName(_name);
+            if (storedVersion is null)
             {
-                ver = new Version(_name);
+                storedVersion = new Version(_name);
             }
 
             latestComicUrl = GetComicLatestUrl();
@@ -909,13 +909,13 @@ namespace VellaZa.Libraries.Comic
                 _version = comparableVersion;
                 // The comparison is ordinal and case-sensitive. An empty derived version never
                 // marks the comic as new, so a failed or cached lookup leaves IsNew unchanged.
-                if (comparableVersion is not null && comparableVersion.Length > 0 && Operators.CompareString(comparableVersion, ver.ComicVersion, false) != 0)
+                if (comparableVersion is not null && comparableVersion.Length > 0 && Operators.CompareString(comparableVersion, storedVersion.ComicVersion, false) != 0)
                 {
                     _isNew = true;
                 }
             }
 
-            parentComics.RaiseEventCheckingForUpdatedFinished(this);
+            parentComics.RaiseEventCheckingForUpdateFinished(this);
 
         }
 
@@ -1201,7 +1201,7 @@ namespace VellaZa.Libraries.Comic
         /// Gets the comic URL for the comic page previous to the latest one.
         /// </summary>
         /// <param name="sourcePage">Source URL to get the comic URL from. Can be null (Nothing in VB).</param>
-        /// <returns>A string containing the comic URL that was requested.</returns>
+        /// <returns>The strip found on the page, or null.</returns>
         public ComicItem GetPreviousComicUrl(string sourcePage = null)
         {
             string url = _latestComicUrl;
@@ -1340,7 +1340,7 @@ namespace VellaZa.Libraries.Comic
         /// Gets the comic URL for the comic page after to the latest one.
         /// </summary>
         /// <param name="sourcePage">Source URL to get the comic URL from. Can be null (Nothing in VB).</param>
-        /// <returns>A string containing the comic URL that was requested.</returns>
+        /// <returns>The strip found on the page, or null.</returns>
         public ComicItem GetNextComicUrl(string sourcePage = null)
         {
             string url = _latestComicUrl;
@@ -1525,12 +1525,12 @@ namespace VellaZa.Libraries.Comic
         /// <summary>
         /// Find the comic URL's comic redirect URL. This is used to find the "previous" comic URL.
         /// </summary>
-        private string GetPreviousRedirectUrlPage(string previousPage = null)
+        private string GetPreviousRedirectUrlPage(string sourcePage = null)
         {
             string sourceUrl = _latestComicUrl;
-            if (previousPage is not null)
+            if (sourcePage is not null)
             {
-                sourceUrl = previousPage;
+                sourceUrl = sourcePage;
             }
 
             List<string> links = GetDocumentLinks(sourceUrl);
@@ -1584,12 +1584,12 @@ namespace VellaZa.Libraries.Comic
         /// <summary>
         /// Find the comic URL's comic redirect URL. This is used to find the "next" comic URL.
         /// </summary>
-        private string GetNextRedirectUrlPage(string nextPage = null)
+        private string GetNextRedirectUrlPage(string sourcePage = null)
         {
             string sourceUrl = _latestComicUrl;
-            if (nextPage is not null)
+            if (sourcePage is not null)
             {
-                sourceUrl = nextPage;
+                sourceUrl = sourcePage;
             }
 
             List<string> links = GetDocumentLinks(sourceUrl);
@@ -1613,13 +1613,13 @@ namespace VellaZa.Libraries.Comic
         /// <summary>
         /// Find the comic URL's comic redirect URL. This is used to find the "next" comic URL.
         /// </summary>
-        private List<string> GetNextRedirectUrlPages(string currentPage = null)
+        private List<string> GetNextRedirectUrlPages(string sourcePage = null)
         {
             List<string> candidates = new List<string>();
             string sourceUrl = _latestComicUrl;
-            if (currentPage is not null)
+            if (sourcePage is not null)
             {
-                sourceUrl = currentPage;
+                sourceUrl = sourcePage;
             }
 
             List<string> links = GetDocumentLinks(sourceUrl);
@@ -1738,7 +1738,7 @@ namespace VellaZa.Libraries.Comic
         /// <summary>
         /// parses an HtmlNode to find a name/value pair, and adds the resulting image to the list
         /// </summary>
-        private void ParseLink(HtmlNode node, string name, string url, ref List<ComicItem> links)
+        private void ParseLink(HtmlNode node, string name, string url, ref List<ComicItem> images)
         {
 
             HtmlAttribute att = node.Attributes[name];
@@ -1878,9 +1878,9 @@ namespace VellaZa.Libraries.Comic
             newLink.ImageUrl = newLink.ImageUrl.Replace("\n", "");
 
             //Add one, but check to see if any that already exist are duplicates.
-            if (IsImageItemUnique(newLink, links))
+            if (IsImageItemUnique(newLink, images))
             {
-                links.Add(newLink);
+                images.Add(newLink);
             }
         }
 
@@ -1974,16 +1974,16 @@ namespace VellaZa.Libraries.Comic
         /// </summary>
         private string DoStripStrings(string url)
         {
-            string[] splitStrip = _stripStrings.Split(';');
+            string[] strips = _stripStrings.Split(';');
             string parseUrl;
             parseUrl = url;
-            foreach (string stripSplit in splitStrip)
+            foreach (string strip in strips)
             {
-                if (stripSplit.Length == 0)
+                if (strip.Length == 0)
                 {
                     continue;
                 }
-                parseUrl = parseUrl.Replace(stripSplit, "");
+                parseUrl = parseUrl.Replace(strip, "");
             }
 
             return parseUrl;
@@ -2019,14 +2019,14 @@ namespace VellaZa.Libraries.Comic
             return false;
         }
 
-        private bool IsImageItemUnique(ComicItem imageItem, List<ComicItem> links)
+        private bool IsImageItemUnique(ComicItem imageItem, List<ComicItem> images)
         {
-            if (links is null)
+            if (images is null)
             {
                 return true;
             }
 
-            foreach (ComicItem checkLink in links)
+            foreach (ComicItem checkLink in images)
             {
                 if (Operators.CompareString(checkLink.ImageUrl.ToLower(), imageItem.ImageUrl.ToLower(), false) == 0)
                 {
@@ -2099,10 +2099,10 @@ namespace VellaZa.Libraries.Comic
             return filename;
         }
 
-        private bool DownloadFileWithProgress(Uri uri, string localFileName, DownloadFileInfo downloadFileInfoCallback, [Optional, DefaultParameterValue(null)] DownloadFileFlags flags, [Optional, DefaultParameterValue(null)] ref string ErrorMsg)
+        private bool DownloadFileWithProgress(Uri uri, string localFileName, DownloadFileInfo downloadFileInfoCallback, [Optional, DefaultParameterValue(null)] DownloadFileFlags flags, [Optional, DefaultParameterValue(null)] ref string errorMessage)
         {
 
-            int dataReadFile = 0, dataRead;
+            int totalBytesRead = 0, dataRead;
 
             int chunkSize = Parent.Settings.NetworkReadBuffer;
             byte[] chunkBytes;
@@ -2119,7 +2119,7 @@ namespace VellaZa.Libraries.Comic
 
             Stream stream;
             HttpWebRequest httpRequest;
-            WebResponse httpRequestResponse;
+            WebResponse httpResponse;
             Stream fileStream;
 
 
@@ -2142,7 +2142,7 @@ namespace VellaZa.Libraries.Comic
             catch (Exception ex)
             {
                 Parent.RaiseEvent_DebugLog(LogType.Fatal, this, "Error requesting comic image: " + ex.Message);
-                ErrorMsg = ex.Message;
+                errorMessage = ex.Message;
                 return false;
             }
 
@@ -2171,26 +2171,26 @@ namespace VellaZa.Libraries.Comic
 
             try
             {
-                httpRequestResponse = httpRequest.GetResponse();
-                stream = httpRequestResponse.GetResponseStream();
+                httpResponse = httpRequest.GetResponse();
+                stream = httpResponse.GetResponseStream();
             }
 
             catch (Exception ex)
             {
                 Parent.RaiseEvent_DebugLog(LogType.Fatal, this, "Error getting request response. Url: " + uri.ToString() + ". Error: " + ex.Message);
-                ErrorMsg = ex.Message;
+                errorMessage = ex.Message;
                 return false;
             }
 
             if (downloadFileInfoCallback is not null)
             {
-                downloadFileInfoCallback.EventDownloadStarting(uri, localFileName, httpRequestResponse);
+                downloadFileInfoCallback.EventDownloadStarting(uri, localFileName, httpResponse);
             }
 
             // A zero length is only logged. The body is still read.
-            if (httpRequestResponse.ContentLength == 0L)
+            if (httpResponse.ContentLength == 0L)
             {
-                Parent.RaiseEvent_DebugLog(LogType.Warning, this, "Server reports that the comic image has a filesize of " + httpRequestResponse.ContentLength + ".");
+                Parent.RaiseEvent_DebugLog(LogType.Warning, this, "Server reports that the comic image has a filesize of " + httpResponse.ContentLength + ".");
             }
 
             try
@@ -2202,8 +2202,8 @@ namespace VellaZa.Libraries.Comic
             catch (Exception ex)
             {
                 Parent.RaiseEvent_DebugLog(LogType.Fatal, this, "Error creating initial comic file: " + ex.Message);
-                ErrorMsg = ex.Message;
-                httpRequestResponse.Close();
+                errorMessage = ex.Message;
+                httpResponse.Close();
                 return false;
             }
 
@@ -2220,8 +2220,8 @@ namespace VellaZa.Libraries.Comic
                     // Write bytes to the file - this is blocking code
                     fileStream.Write(chunkBytes, 0, dataRead);
 
-                    // update our dataRead which we'll use to report on the progress of the file
-                    dataReadFile = checked(dataReadFile + dataRead);
+                    // totalBytesRead is what is reported as the progress of the file
+                    totalBytesRead = checked(totalBytesRead + dataRead);
 
                     /* Status Updates - When we're downloading
                      * We report the number of bytes read so far
@@ -2229,7 +2229,7 @@ namespace VellaZa.Libraries.Comic
                      */
                     if (downloadFileInfoCallback is not null)
                     {
-                        downloadFileInfoCallback.EventDownloadPercentage(this, uri, localFileName, dataReadFile);
+                        downloadFileInfoCallback.EventDownloadPercentage(this, uri, localFileName, totalBytesRead);
                         // Cancel is read only after each chunk has been written. A cancelled
                         // download deletes its partial file and returns false.
                         if (downloadFileInfoCallback.Cancel)
@@ -2245,7 +2245,7 @@ namespace VellaZa.Libraries.Comic
                 stream.Close();
                 fileStream.Close();
                 System.IO.File.Delete(localFileName);
-                ErrorMsg = ex.Message;
+                errorMessage = ex.Message;
                 Parent.RaiseEvent_DebugLog(LogType.Fatal, this, "Error during read/write of comic image data. Url: " + uri.ToString() + ". Error: " + ex.Message);
                 return false;
             }
@@ -2303,7 +2303,7 @@ namespace VellaZa.Libraries.Comic
             }
 
             /// <summary>
-            /// downloadStartingEvent is raised before we start requesting/reading from the remote resource 
+            /// DownloadStarting is raised before we start requesting/reading from the remote resource 
             /// </summary>
             public event DownloadStartingEventHandler DownloadStarting;
 
@@ -2313,7 +2313,7 @@ namespace VellaZa.Libraries.Comic
             }
 
             /// <summary>
-            /// downloadPercentageEvent is raised during the download of the resource, once for every chunk read.
+            /// DownloadPercentage is raised during the download of the resource, once for every chunk read.
             /// if you wish to be able to cancel, you should handle this event and make sure that the Cancel property is true, which will stop the download.
             /// </summary>
             public event DownloadPercentageEventHandler DownloadPercentage;

@@ -242,13 +242,13 @@ namespace VellaZa.Libraries.Comic
             DeveloperLog = null;
         }
 
-        public void RaiseEventCheckingForUpdatedStarted(Definition definition)
+        public void RaiseEventCheckingForUpdateStarted(Definition definition)
         {
             Comics comics = this;
             CheckingForUpdateStarted?.Invoke(ref comics, ref definition);
         }
 
-        public void RaiseEventCheckingForUpdatedFinished(Definition definition)
+        public void RaiseEventCheckingForUpdateFinished(Definition definition)
         {
             Comics comics = this;
             CheckingForUpdateFinished?.Invoke(ref comics, ref definition);
