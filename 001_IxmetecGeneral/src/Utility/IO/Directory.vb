@@ -66,10 +66,10 @@ Public Class Directory
 
         Try
             For Each dir As String In directories
-                ' Next we will get the attributes of the file in the current loop and check if the file is readonly using AND operator.
+                ' Next we will get the attributes of the folder in the current loop and check if the folder is readonly using AND operator.
                 Dim info As New DirectoryInfo(dir)
                 If (info.Attributes And FileAttributes.ReadOnly) <> 0 Then
-                    ' If the file is requre then to delete the file we will first remove the readonly attributes.
+                    ' If it is, the readonly attribute is removed before the folder is deleted.
                     info.Attributes = FileAttributes.Normal
                 End If
                 info = Nothing

@@ -6,15 +6,13 @@ Namespace Utility.Windows
         ''' shadows are not supported, it comes back unchanged.
         ''' </summary>
         Public Shared Function GetCreateParamsForDropShadow(ByVal myBaseParams As CreateParams) As CreateParams
-            Dim returnValue As CreateParams = myBaseParams
-
             If OSFeature.IsPresent(SystemParameter.DropShadow) Then
-                returnValue.ClassStyle = &H20808
-                returnValue.Style = &H84000000
-                returnValue.ExStyle = &H88
+                myBaseParams.ClassStyle = &H20808
+                myBaseParams.Style = &H84000000
+                myBaseParams.ExStyle = &H88
             End If
 
-            Return returnValue
+            Return myBaseParams
         End Function
     End Class
 
