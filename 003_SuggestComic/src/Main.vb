@@ -94,14 +94,14 @@ Partial Friend Class Main
         Dim testComicName As String = txtComicName.Text.ToLower.Replace(" ", "").Replace("-", "")
         Dim testComicWebsiteUrl As String = txtComicWebsiteUrl.Text.ToLower.Replace("http://", "").Replace("/", "").Replace("www.", "")
 
-        For Each Definition As VellaZa.Libraries.Comic.Definition In Comics.Database.Definitions
-            If testComicName = Definition.Name.ToLower.Replace(" ", "").Replace("-", "") OrElse testComicWebsiteUrl = Definition.LatestComicUrl.ToLower.Replace("http://", "").Replace("/", "").Replace("www.", "") Then
+        For Each existing As VellaZa.Libraries.Comic.Definition In Comics.Database.Definitions
+            If testComicName = existing.Name.ToLower.Replace(" ", "").Replace("-", "") OrElse testComicWebsiteUrl = existing.LatestComicUrl.ToLower.Replace("http://", "").Replace("/", "").Replace("www.", "") Then
                 If (MessageBox.Show("Your Suggestion" & vbCrLf & _
                                     vbTab & "Comic Name: " & txtComicName.Text & vbCrLf & _
                                     vbTab & "Comic Url: " & txtComicWebsiteUrl.Text & vbCrLf & vbCrLf & _
                                     "Existing Comic" & vbCrLf & _
-                                    vbTab & "Comic Name: " & Definition.Name & vbCrLf & _
-                                    vbTab & "Comic Url: " & Definition.PublisherUrl & vbCrLf & vbCrLf & _
+                                    vbTab & "Comic Name: " & existing.Name & vbCrLf & _
+                                    vbTab & "Comic Url: " & existing.PublisherUrl & vbCrLf & vbCrLf & _
                                     "Can you absolutely confirm that your comic is different from the existing entry? If you can, please click on Yes to continue and submit your suggestion." & vbCrLf & vbCrLf & _
                                     "Please do not suggest existing comics for inclusion.", "Already Exists", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.No) Then Return False
             End If
