@@ -1,6 +1,6 @@
 Namespace Common
 ''' <summary>
-''' Holds the one running update window, which Startup assigns before calling Application.Run.
+''' Holds the one running Database Information window, which Startup assigns before calling Application.Run.
 ''' </summary>
 Class Forms
 

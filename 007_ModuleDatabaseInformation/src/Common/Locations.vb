@@ -25,7 +25,7 @@ Class Locations
         Friend Shared Property SettingsUser As String = IO.Path.Combine(Locations.Path.ApplicationData, "SettingsUser.xml")
         Friend Shared Property SettingsSystem As String = IO.Path.Combine(Locations.Path.ApplicationData, "SettingsSystem.xml")
         ''' <summary>
-        ''' The catalogue file the update window loads on open. Built from the per-user application
+        ''' The catalogue file the Database Information window loads on open. Built from the per-user application
         ''' data folder above.
         ''' </summary>
         Friend Shared Property Comics As String = IO.Path.Combine(Locations.Path.ApplicationData, "Comics.xml")
