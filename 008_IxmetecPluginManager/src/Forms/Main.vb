@@ -214,22 +214,22 @@ Friend Class Main
 
     Private Sub AddPluginDetail(ByVal group As String, ByVal name As String, ByVal value As String)
         ' Create a new group if one doesn't exist and get it...
-        Dim g As ListViewGroup = Nothing
+        Dim detailGroup As ListViewGroup = Nothing
         ' Groups are found by Name, and each one is created the first time a detail uses it, so
         ' they appear in the order added.
-        For Each vlg As ListViewGroup In Me.lvwPluginDetails.Groups
-            If vlg.Name = group Then
-                g = vlg
+        For Each existingGroup As ListViewGroup In Me.lvwPluginDetails.Groups
+            If existingGroup.Name = group Then
+                detailGroup = existingGroup
                 Exit For
             End If
         Next
-        If g Is Nothing Then
-            g = New ListViewGroup(group, group)
-            Me.lvwPluginDetails.Groups.Add(g)
+        If detailGroup Is Nothing Then
+            detailGroup = New ListViewGroup(group, group)
+            Me.lvwPluginDetails.Groups.Add(detailGroup)
         End If
 
         ' Create a new item...
-        Dim lvi As New ListViewItem(name, g)
+        Dim lvi As New ListViewItem(name, detailGroup)
         lvi.SubItems.Add(value)
         Me.lvwPluginDetails.Items.Add(lvi)
     End Sub
