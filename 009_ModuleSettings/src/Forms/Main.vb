@@ -63,7 +63,7 @@ Friend Class Main
 
 #Region "General settings..."
 
-    Private Sub chkStartup_CheckForDatabaseUpdates_CheckedChanged(sender As Object, e As EventArgs) _
+    Private Sub chkStartup_CheckForApplicationAndDatabaseUpdates_CheckedChanged(sender As Object, e As EventArgs) _
         Handles chkStartup_CheckForApplicationAndDatabaseUpdates.CheckedChanged
 
         ' The designer starts this box disabled. This keeps it in step with its parent box,
@@ -138,13 +138,13 @@ Friend Class Main
             chkInput_Modifiers_AltKey.Checked = SelectedInputItem.ModifierAlt
 
             ' ... display the selected key and action to do
-            For Each I As Ixmetec.General.Collections.NameValueIntegerPair In cboInput_Key.Items
+            For Each keyEntry As Ixmetec.General.Collections.NameValueIntegerPair In cboInput_Key.Items
 
                 ' Keys has aliased members that share a value, so several entries can match one
                 ' key; the first match is selected.
-                If I.Value = CInt(SelectedInputItem.Key) Then
+                If keyEntry.Value = CInt(SelectedInputItem.Key) Then
 
-                    cboInput_Key.SelectedItem = I
+                    cboInput_Key.SelectedItem = keyEntry
                     Exit For
 
                 End If
@@ -153,11 +153,11 @@ Friend Class Main
 
             ' Action entries wrap their name/value pair in Data, so the match goes through it
             ' rather than the item itself.
-            For Each I As ComboBoxEx.ComboBoxExBaseItem In cboInput_Action.Items
+            For Each actionEntry As ComboBoxEx.ComboBoxExBaseItem In cboInput_Action.Items
 
-                If DirectCast(I.Data, Ixmetec.General.Collections.NameValueIntegerPair).Value = CInt(SelectedInputItem.Action) Then
+                If DirectCast(actionEntry.Data, Ixmetec.General.Collections.NameValueIntegerPair).Value = CInt(SelectedInputItem.Action) Then
 
-                    cboInput_Action.SelectedItemEx = I
+                    cboInput_Action.SelectedItemEx = actionEntry
                     Exit For
 
                 End If
@@ -249,7 +249,7 @@ Friend Class Main
 
     End Sub
 
-    Private Sub chkInput_Modifiers_Control_CheckedChanged(sender As Object, e As EventArgs) Handles chkInput_Modifiers_ControlKey.CheckedChanged
+    Private Sub chkInput_Modifiers_ControlKey_CheckedChanged(sender As Object, e As EventArgs) Handles chkInput_Modifiers_ControlKey.CheckedChanged
 
         ' Changed the control modifier value...
 
@@ -646,11 +646,11 @@ Friend Class Main
         lvwInput_Shortcuts.BeginUpdate()
         lvwInput_Shortcuts.Items.Clear()
         ' Each Tag holds the settings' own InputItem instance, not a copy.
-        For Each I As Input.InputItem In SettingsUser.Input.Items
+        For Each shortcut As Input.InputItem In SettingsUser.Input.Items
 
-            Dim oListViewItem As New ListViewItem(I.ToString()) With {.Checked = I.Enabled, .Tag = I}
+            Dim oListViewItem As New ListViewItem(shortcut.ToString()) With {.Checked = shortcut.Enabled, .Tag = shortcut}
 
-            oListViewItem.SubItems.Add(I.Action.ToString)
+            oListViewItem.SubItems.Add(shortcut.Action.ToString)
 
             lvwInput_Shortcuts.Items.Add(oListViewItem)
 
@@ -731,10 +731,10 @@ Friend Class Main
         SettingsUser.Input.Items.Clear()
         ' The input list is cleared and rebuilt from the list's Tag objects in display order.
         ' Additions and removals therefore take effect here, and removed shortcuts do not survive.
-        Dim I As ListViewItem
-        For Each I In lvwInput_Shortcuts.Items
-            DirectCast(I.Tag, Input.InputItem).Enabled = I.Checked
-            SettingsUser.Input.Items.Add(DirectCast(I.Tag, Input.InputItem))
+        Dim listItem As ListViewItem
+        For Each listItem In lvwInput_Shortcuts.Items
+            DirectCast(listItem.Tag, Input.InputItem).Enabled = listItem.Checked
+            SettingsUser.Input.Items.Add(DirectCast(listItem.Tag, Input.InputItem))
         Next
 
         ' advanced
