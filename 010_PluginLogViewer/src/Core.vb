@@ -24,7 +24,7 @@ Public Class Core
         Dim mnuIxmetecTools As ToolStripMenuItem = DirectCast(Services.Gui.FindMenuItemByName("mnuTools"), ToolStripMenuItem)
 
         If mnuIxmetecTools Is Nothing Then
-            Services.Logging.AddEntry(Logging.LogType.Warning, "Log Viewer", "The Tools menu doesn't seem to be present within Ixmetec's interface. Has another plugin removed/renamed it?")
+            Services.Logging.AddEntry(Logging.LogType.Warning, Plugin.PluginName, "The Tools menu doesn't seem to be present within Ixmetec's interface. Has another plugin removed/renamed it?")
             Return InitialiseResult.Failed
         End If
 

@@ -158,14 +158,14 @@ Friend Class Main
     Private Function GenerateLog(ByVal logStream As System.Collections.ObjectModel.ReadOnlyCollection(Of LogItem)) As String
         ' The export ignores the current filter and the Plugin column. It writes every entry's
         ' time and text.
-        Dim sEntry As String = "==============================================================================================" & vbCrLf
+        Dim logText As String = "==============================================================================================" & vbCrLf
         For Each oEntry As LogItem In logStream
-            sEntry = sEntry & vbTab & oEntry.Time.ToLongTimeString & vbTab & oEntry.Text & vbCrLf
+            logText = logText & vbTab & oEntry.Time.ToLongTimeString & vbTab & oEntry.Text & vbCrLf
         Next
         ' "N0" adds group separators to the count, e.g. 1234 gives "1,234 Entries" under an en-US
         ' culture.
-        sEntry = sEntry & "==============================================================================================" & vbCrLf & "                                                                             " & logStream.Count.ToString("N0") & " Entries"
-        Return sEntry
+        logText = logText & "==============================================================================================" & vbCrLf & "                                                                             " & logStream.Count.ToString("N0") & " Entries"
+        Return logText
     End Function
 
     Private Sub SaveLog(ByVal logData As String, ByVal fileName As String)
