@@ -1759,13 +1759,13 @@ namespace VellaZa.Libraries.Comic
             //go up path
             if (GoUpPath > 0)
             {
-                string goUpPath;
+                string lastPart;
                 for (int i = 1; i <= GoUpPath; i++)
                 {
-                    goUpPath = Path.GetLastPath(url);
-                    if (goUpPath is not null && goUpPath.Length > 0)
+                    lastPart = Path.GetLastPath(url);
+                    if (lastPart is not null && lastPart.Length > 0)
                     {
-                        url = url.Replace(goUpPath, "");
+                        url = url.Replace(lastPart, "");
                         if (url.EndsWith("//"))
                         {
                             url = url.Substring(0, checked(url.Length - 1));
@@ -1923,27 +1923,27 @@ namespace VellaZa.Libraries.Comic
                 url = url.Substring(0, checked(url.LastIndexOf('/') + 1));
             }
 
-            string tempLink = att.Value;
-            if (tempLink.StartsWith("./"))
+            string linkValue = att.Value;
+            if (linkValue.StartsWith("./"))
             {
-                tempLink = tempLink.Substring(2);
+                linkValue = linkValue.Substring(2);
             }
 
-            if (tempLink.StartsWith(uri.Scheme))
+            if (linkValue.StartsWith(uri.Scheme))
             {
-                url = tempLink;
+                url = linkValue;
             }
-            else if (!url.EndsWith("/") && !tempLink.StartsWith("/"))
+            else if (!url.EndsWith("/") && !linkValue.StartsWith("/"))
             {
-                url = url + "/" + tempLink;
+                url = url + "/" + linkValue;
             }
-            else if (tempLink.StartsWith("/"))
+            else if (linkValue.StartsWith("/"))
             {
-                url = uri.Scheme + Uri.SchemeDelimiter + uri.Authority + tempLink;
+                url = uri.Scheme + Uri.SchemeDelimiter + uri.Authority + linkValue;
             }
             else
             {
-                url += tempLink;
+                url += linkValue;
             }
 
             url = url.Replace("\r", "");
