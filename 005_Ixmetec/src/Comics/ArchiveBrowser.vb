@@ -257,12 +257,12 @@ Namespace Comics
         Private Shared Sub SortComics(ByVal files As List(Of String))
             Dim fi As System.IO.FileInfo = Nothing
             Dim creationTime As Date = DateTime.Now
-            Dim ts As New TimeSpan(1, 0, 0)
+            Dim oneHour As New TimeSpan(1, 0, 0)
             For Each fileName As String In files
                 If Helpers.IO.FileExists(fileName) Then
                     fi = New System.IO.FileInfo(fileName)
                     If fi IsNot Nothing Then
-                        creationTime = creationTime.Subtract(ts)
+                        creationTime = creationTime.Subtract(oneHour)
                         fi.CreationTime = creationTime
                         ' Mono keeps no creation time on Linux and reads it from the write time.
                         fi.LastWriteTime = creationTime

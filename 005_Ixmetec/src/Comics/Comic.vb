@@ -54,14 +54,14 @@ Namespace Comics
 				Return VirtualType.Copy
 			Else
 
-				' Get all sections from the !Virtual.ini file.
+				' Get all sections from the Virtual.ini file.
 				Dim sections As List(Of String) = Helpers.INI.GetSectionNames(Locations.File.ComicsVirtual)
 				' If the file could not be loaded or does not contain any sections, return unknown.
 				If sections Is Nothing Then
 					Return VirtualType.Unknown
 				End If
 
-				' Find out if there's a matching section name in the !Virtual.ini file.
+				' Find out if there's a matching section name in the Virtual.ini file.
 				For Each section As String In sections
 					' Section names are matched regardless of case.
 					If section.ToLower = name.ToLower Then
@@ -289,7 +289,7 @@ Namespace Comics
 
 		Friend Shared Sub AddAltTextForNonSelectedComic(ByVal comicImageFileName As String, ByVal comicAltText As String)
 			' If an alt text changes for a comic that isn't selected (in Common.Forms.Main.lvwComics),
-			' the AltText property within Common.Forms.Main needs updating as it will be used again.
+			' the AltText property within Comics.Comic needs updating as it will be used again.
 			' Deselection will load a clean version of the !AltText.xml file to update possibly
 			' changed alt text.
 

@@ -10,7 +10,7 @@ Namespace Comics
     ''' </summary>
     Friend Class Download
 
-        Private Delegate Sub DownloadSelectedComicCB(ByVal pars As ComicDownloadParameters)
+        Private Delegate Sub DownloadSelectedComicCB(ByVal parameters As ComicDownloadParameters)
         ''' <summary>
         ''' Argument for the worker thread. The one-argument constructor leaves ComicItem as
         ''' Nothing.
@@ -31,7 +31,7 @@ Namespace Comics
         ''' already true when the thread runs. StopPressed is reset so an earlier stop does not
         ''' cancel this download.
         ''' </summary>
-        Friend Shared Sub DownloadSelectedComic(ByVal pars As ComicDownloadParameters)
+        Friend Shared Sub DownloadSelectedComic(ByVal parameters As ComicDownloadParameters)
             Common.Gui.SetNetworkOperation(True, True)
             Common.Gui.SetProgressBarStyle(ProgressBarStyle.Marquee)
             IsDownloadingComic = True
@@ -42,28 +42,28 @@ Namespace Comics
             threadDownloadComic.Name = "Comic Downloader"
             ' A background thread does not keep the process alive after the main form closes.
             threadDownloadComic.IsBackground = True
-            threadDownloadComic.Start(pars)
+            threadDownloadComic.Start(parameters)
         End Sub
         ''' <summary>
         ''' Runs on the worker thread. If the list item's Tag is not a Definition, nothing is
         ''' downloaded, but the cursor, progress and busy state are still reset below.
         ''' </summary>
-        Private Shared Sub doDownloadSelectedComic(ByVal pars As ComicDownloadParameters)
+        Private Shared Sub doDownloadSelectedComic(ByVal parameters As ComicDownloadParameters)
             Dim successful As Boolean
             Common.Gui.SetProgressDisplayPanel(True)
             Application.DoEvents()
-            Dim comicDef As Definition = pars.ListviewItem.Tag
+            Dim comicDef As Definition = parameters.ListviewItem.Tag
             Dim comicItem As Definition.ComicItem = Nothing
             Try
                 If Not comicDef Is Nothing Then
-                    Common.Gui.SetListviewItemImage(pars.ListviewItem, Enumeration.ListviewItemImage.Download, True)
+                    Common.Gui.SetListviewItemImage(parameters.ListviewItem, Enumeration.ListviewItemImage.Download, True)
                     Common.Gui.SetFormCursor(Common.Forms.Main, Cursors.WaitCursor)
                     Dim archivePath As String = Nothing
                     ' The archive folder is passed only when archiving covers this comic,
                     ' otherwise Nothing. Example: ArchivePath "C:\Archive" and NameOsFriendly
                     ' "Foo" give "C:\Archive\Foo".
                     If Common.Settings.Main.ArchiveComics = Enumeration.ArchiveComicsType.All Or (Common.Settings.Main.ArchiveComics = Enumeration.ArchiveComicsType.Favourites AndAlso comicDef.IsFavourite) Then archivePath = IO.Path.Combine(Common.Settings.Main.ArchivePath, comicDef.NameOsFriendly)
-                    comicItem = comicDef.Download(Download.DownloadProgressCallBack, archivePath, pars.ComicItem)
+                    comicItem = comicDef.Download(Download.DownloadProgressCallBack, archivePath, parameters.ComicItem)
                     ' Cancel is set from the progress handler when Stop was pressed. The partial
                     ' file is deleted and comicItem is cleared, so every later step treats the
                     ' download as failed.
@@ -86,7 +86,7 @@ Namespace Comics
                                 Common.Gui.SetComicImage(comicItem)
                             End If
                         End If
-                        Common.Gui.SetListviewItemImage(pars.ListviewItem, False)
+                        Common.Gui.SetListviewItemImage(parameters.ListviewItem, False)
                     End If
                 End If
             Catch ex As Exception
@@ -98,7 +98,7 @@ Namespace Comics
                 If Not Comic.CurrentComic Is Nothing AndAlso Comic.CurrentComic.Name = comicDef.Name Then Common.Gui.SetComicImage(Nothing)
             End Try
             ' This reset runs on both the success path and the failure path.
-            Common.Gui.SetListviewItemImage(pars.ListviewItem, False)
+            Common.Gui.SetListviewItemImage(parameters.ListviewItem, False)
             Common.Gui.SetFormCursor(Common.Forms.Main, Cursors.Default)
             Common.Gui.SetNetworkOperation(False, False)
             Common.Gui.SetProgress(False, 0, 0)
@@ -139,7 +139,7 @@ Namespace Comics
                 Common.Gui.UpdateComicDownloadedState(True)
                 If comicDef.AlreadyExists And Not ArchiveBrowser.IsDownloadingWebArchive Then
                     comicDef.MarkAsRead()
-                    Common.Gui.SetListviewItemImage(pars.ListviewItem, False)
+                    Common.Gui.SetListviewItemImage(parameters.ListviewItem, False)
                     Comic.Service.SaveVersions()
                 End If
                 ' A download that did not pass the archive step is queued for cleanup instead of

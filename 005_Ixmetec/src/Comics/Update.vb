@@ -14,7 +14,7 @@ Namespace Comics
             Friend Property ListItems As New List(Of ListViewItem)
         End Class
         Private Shared tmrComicUpdateCheck As New System.Windows.Forms.Timer
-        Private Shared Property ComicUpdatesListItems As List(Of UpdateThread)
+        Private Shared Property UpdateThreads As List(Of UpdateThread)
         ''' <summary>
         ''' Counts finished checks. The run ends when this reaches ComicsToUpdateCheck.
         ''' </summary>
@@ -44,7 +44,7 @@ Namespace Comics
                 Dim d As New CheckForComicUpdatesCB(AddressOf CheckForComicUpdates)
                 Common.Forms.Main.BeginInvoke(d, New Object() {lvItems})
             Else
-                If Not ComicUpdatesListItems Is Nothing Then ComicUpdatesListItems.Clear()
+                If Not UpdateThreads Is Nothing Then UpdateThreads.Clear()
                 Common.Gui.SetNetworkOperation(True, False)
                 IsCheckingForUpdates = True
                 StopPressed = False
@@ -65,14 +65,14 @@ Namespace Comics
                 Dim loopCounter As Integer = 0
                 ' Creates UpdateCheckerThreads threads up front. Only those that receive items are
                 ' started.
-                ComicUpdatesListItems = New List(Of UpdateThread)(Common.Settings.Main.UpdateCheckerThreads - 1)
+                UpdateThreads = New List(Of UpdateThread)(Common.Settings.Main.UpdateCheckerThreads - 1)
                 For counter = 0 To Common.Settings.Main.UpdateCheckerThreads - 1
                     Dim ut As New UpdateThread
                     With ut
                         .Thread = New Threading.Thread(AddressOf doCheckForComicUpdates)
                         .Thread.Name = "Comic Update Checker #" & counter.ToString
                         .Thread.IsBackground = True
-                        ComicUpdatesListItems.Add(ut)
+                        UpdateThreads.Add(ut)
                     End With
                 Next
                 For Each lvItem As ListViewItem In lvItems
@@ -89,7 +89,7 @@ Namespace Comics
                                 ' Items are dealt round-robin. With 3 threads and 7 items the
                                 ' threads get items 0,3,6 / 1,4 / 2,5.
                                 If loopCounter = Common.Settings.Main.UpdateCheckerThreads Then loopCounter = 0
-                                ComicUpdatesListItems(loopCounter).ListItems.Add(lvItem)
+                                UpdateThreads(loopCounter).ListItems.Add(lvItem)
                                 loopCounter += 1
                                 ComicsToUpdateCheck += 1
                             End If
@@ -107,7 +107,7 @@ Namespace Comics
                     UpdateCheckFinished(True)
                     Exit Sub
                 End If
-                For Each ut In ComicUpdatesListItems
+                For Each ut In UpdateThreads
                     ' Threads without items are never started. ForceStop skips them as well.
                     If ut.ListItems.Count > 0 Then ut.Thread.Start(ut.ListItems)
                 Next
@@ -219,7 +219,7 @@ Namespace Comics
         ''' summary then reports the counts reached so far.
         ''' </summary>
         Friend Shared Sub ForceStop()
-            For Each ut As UpdateThread In ComicUpdatesListItems
+            For Each ut As UpdateThread In UpdateThreads
                 If Not ut.ListItems Is Nothing AndAlso ut.ListItems.Count > 0 AndAlso Not ut.Thread Is Nothing Then
                     Try
                         ut.Thread.Abort()
