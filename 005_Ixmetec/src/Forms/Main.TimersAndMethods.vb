@@ -166,7 +166,7 @@ Partial Class Main
 
     ' Every X miliseconds (depending on preferences) perform a check of known comic websites to check for version differences to what the app currently has stored
     Private Sub tmrComicUpdateCheck_Tick(sender As Object, e As EventArgs) Handles tmrComicUpdateCheck.Tick
-        ' This avoids overlapping checks. The interval in the log message is in seconds.
+        ' This avoids overlapping checks.
         If Not Comics.Update.IsCheckingForUpdates AndAlso Not Comics.ArchiveBrowser.IsDownloadingWebArchive Then
             ' Marks the check as automatic before reusing the same handler as the menu item.
             Comics.Update.IsAutoComicUpdateCheck = True
@@ -297,9 +297,9 @@ Partial Class Main
                 For Each itemKey As String In VirtualComics
                     Dim itemPath As String = Helpers.INI.ReadString(itemKey, "Path", "", [Common].Locations.File.ComicsVirtual)
                     If itemPath IsNot Nothing AndAlso itemPath.Length > 0 Then
-                        Dim v As New Types.VirtualComic(itemKey, itemPath) With {.VirtualType = Comics.Comic.GetVirtualComicType(itemKey)}
+                        Dim virtualComic As New Types.VirtualComic(itemKey, itemPath) With {.VirtualType = Comics.Comic.GetVirtualComicType(itemKey)}
 
-                        Dim item As New ListViewItem(itemKey) With {.Tag = v}
+                        Dim item As New ListViewItem(itemKey) With {.Tag = virtualComic}
                         If [Common].Settings.Main.VirtualComicSorting = Enumeration.VirtualGrouping.Bottom Then
                             lvwComics.Items.Add(item)
                         Else
@@ -319,14 +319,14 @@ Partial Class Main
         If LostFoundArchives IsNot Nothing Then
             Dim knownComic As Comic.Definition
             Dim Existing As Boolean
-            For Each Directory As String In LostFoundArchives
+            For Each folder As String In LostFoundArchives
                 Existing = False
                 For Each knownComic In Comics.Comic.Service.Database.Definitions
-                    If knownComic.NameOsFriendly.ToLower = Helpers.Path.GetLastPath(Directory).ToLower Then Existing = True
+                    If knownComic.NameOsFriendly.ToLower = Helpers.Path.GetLastPath(folder).ToLower Then Existing = True
                 Next
 
                 If Not Existing Then
-                    Dim lostComic As New Types.VirtualComic(Helpers.Path.GetLastPath(Directory), Directory)
+                    Dim lostComic As New Types.VirtualComic(Helpers.Path.GetLastPath(folder), folder)
                     Dim item As New ListViewItem(lostComic.Name) With {.Tag = lostComic}
                     If [Common].Settings.Main.VirtualComicSorting = Enumeration.VirtualGrouping.Bottom Then
                         lvwComics.Items.Add(item)
@@ -570,8 +570,8 @@ Partial Class Main
             Exit Sub
         End If
 
-        Dim PreviousComicUrl As Comic.Definition.ComicItem = Comics.Comic.CurrentComic.GetPreviousComicUrl(comicVersion.ComicWebVersion)
-        If PreviousComicUrl Is Nothing OrElse PreviousComicUrl.ImageUrl Is Nothing OrElse PreviousComicUrl.ImageUrl.Length = 0 Then
+        Dim previousComic As Comic.Definition.ComicItem = Comics.Comic.CurrentComic.GetPreviousComicUrl(comicVersion.ComicWebVersion)
+        If previousComic Is Nothing OrElse previousComic.ImageUrl Is Nothing OrElse previousComic.ImageUrl.Length = 0 Then
             [Common].Gui.SetProgressDisplayPanel(False, "Done")
             [Common].Gui.SplashText("Comic Parse Error", "There was an error while attempting to get the previous comic." & "||" & "The attribute for the Previous entry probably isn't matching anything or the ComicImage attribute has run into something unexpected that it is failing to match.", Enumeration.SplashTextType.Fatal)
             System.Media.SystemSounds.Exclamation.Play()
@@ -583,7 +583,7 @@ Partial Class Main
 
         ' While the archive is downloading, the first already-downloaded image only sets the retry
         ' flag and downloading carries on. Only a second hit ends the archive run.
-        If Comics.ArchiveBrowser.IsDownloadingWebArchive AndAlso Comics.ArchiveBrowser.HaveAlreadyDownloadedThisComic(PreviousComicUrl.ImageUrl) Then
+        If Comics.ArchiveBrowser.IsDownloadingWebArchive AndAlso Comics.ArchiveBrowser.HaveAlreadyDownloadedThisComic(previousComic.ImageUrl) Then
             If Not Comics.ArchiveBrowser.IsDownloadingWebArchiveDoneRetryCheck Then
                 Comics.ArchiveBrowser.IsDownloadingWebArchiveDoneRetryCheck = True
             Else
@@ -595,11 +595,11 @@ Partial Class Main
             End If
         End If
 
-        Dim DownloadParams As New Comics.Download.ComicDownloadParameters(lvItem, PreviousComicUrl)
+        Dim DownloadParams As New Comics.Download.ComicDownloadParameters(lvItem, previousComic)
         Comics.Download.DownloadSelectedComic(DownloadParams)
         ' This runs after the download so the next call walks one strip further back. CatchUp
         ' relies on ComicWebVersion being the newest strip already visited.
-        comicVersion.ComicWebVersion = PreviousComicUrl.DownloadedFrom
+        comicVersion.ComicWebVersion = previousComic.DownloadedFrom
     End Sub
 
     Private Sub DownloadNextComic()

@@ -622,8 +622,8 @@ Namespace Helpers
 
         ' =============================================================================
         ' DELETE ALL FILES IN PATH
-        ' Recursively goes through a directory, deleting all files.  It makes no
-        ' attempt to delete directories.
+        ' Recursively goes through a directory, deleting all files and subdirectories.  It makes no
+        ' attempt to delete the directory itself.
         ' =============================================================================
         Friend Shared Sub DeleteAllFilesInDirectory(ByVal path As String)
 
