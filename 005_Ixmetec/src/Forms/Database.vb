@@ -69,24 +69,24 @@ Friend Class Database
     ''' </summary>
     Private Function GetTextHeight(ByVal text As String, ByVal font As Font, ByVal width As Integer) As Integer
         'initialize string format
-        Dim frmt As StringFormat
+        Dim textFormat As StringFormat
         If Me.RightToLeft <> Windows.Forms.RightToLeft.Yes Then
             ' Trailing spaces are counted so the measured size matches the text as it is laid out.
-            frmt = New StringFormat(StringFormatFlags.MeasureTrailingSpaces)
+            textFormat = New StringFormat(StringFormatFlags.MeasureTrailingSpaces)
         Else
-            frmt = New StringFormat(StringFormatFlags.DirectionRightToLeft Or StringFormatFlags.MeasureTrailingSpaces)
+            textFormat = New StringFormat(StringFormatFlags.DirectionRightToLeft Or StringFormatFlags.MeasureTrailingSpaces)
         End If
 
         'Get the Graphics object
         Dim g As Graphics
         g = Me.labInformation.CreateGraphics()
         'Measure the string
-        Dim mstr As SizeF = g.MeasureString(text, font, width, frmt)
+        Dim textSize As SizeF = g.MeasureString(text, font, width, textFormat)
         'dispose the Graphics object
         g.Dispose()
-        frmt.Dispose()
+        textFormat.Dispose()
         'return
-        GetTextHeight = CInt(mstr.Height)
+        GetTextHeight = CInt(textSize.Height)
 
     End Function
 

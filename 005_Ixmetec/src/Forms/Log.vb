@@ -255,10 +255,10 @@ Friend Class Log
         picDevelopers_ImagePreview.Image = Nothing
         Me.Cursor = Cursors.AppStarting
         ' "[n] link" and "[n]: link" rows both give the link.
-        Dim imageData As String = tvwDevelopers_Details.SelectedNode.Text.Substring(tvwDevelopers_Details.SelectedNode.Text.IndexOf("]"c) + 1).TrimStart(":"c, " "c)
+        Dim imageUrl As String = tvwDevelopers_Details.SelectedNode.Text.Substring(tvwDevelopers_Details.SelectedNode.Text.IndexOf("]"c) + 1).TrimStart(":"c, " "c)
         ' An earlier preview is removed, so a failed download doesn't show it again.
         Helpers.IO.DeleteFile(Common.Locations.File.DeveloperPreview)
-        bkgPreview.RunWorkerAsync(imageData)
+        bkgPreview.RunWorkerAsync(imageUrl)
     End Sub
 
     Private Sub bkgPreview_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bkgPreview.DoWork
@@ -292,14 +292,14 @@ Friend Class Log
 
     Private Sub DisplayPreview()
         ' Load image into preview panel
-        Dim imageStream As Image = Nothing
+        Dim previewImage As Image = Nothing
         ' LoadImage returns Nothing when the file cannot be read as an image.
-        imageStream = Utility.Imaging.LoadImage(Common.Locations.File.DeveloperPreview, Nothing)
-        If imageStream Is Nothing Then labDevelopers_ImagePreview.Text = "The downloaded file is not an image."
+        previewImage = Utility.Imaging.LoadImage(Common.Locations.File.DeveloperPreview, Nothing)
+        If previewImage Is Nothing Then labDevelopers_ImagePreview.Text = "The downloaded file is not an image."
         ' Exactly one of the label and the picture box is visible after loading.
-        labDevelopers_ImagePreview.Visible = (imageStream Is Nothing)
-        picDevelopers_ImagePreview.Visible = (imageStream IsNot Nothing)
-        picDevelopers_ImagePreview.Image = imageStream
+        labDevelopers_ImagePreview.Visible = (previewImage Is Nothing)
+        picDevelopers_ImagePreview.Visible = (previewImage IsNot Nothing)
+        picDevelopers_ImagePreview.Image = previewImage
     End Sub
 
 #End Region

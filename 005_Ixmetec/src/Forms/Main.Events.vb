@@ -463,8 +463,8 @@ Namespace Forms
             Dim Comic As VellaZa.Libraries.Comic.Definition
 
             Dim filesize As Long
-            Dim spaceIdMsg, filesizeMsg As String
-            Dim spaceIdSize As Long
+            Dim usedSpaceMsg, filesizeMsg As String
+            Dim usedSpace As Long
 
             Dim msg As String = ""
 
@@ -484,8 +484,8 @@ Namespace Forms
                 filesize = Helpers.IO.Filesize(Comics.Comic.CurrentFilename)
                 ' Used Space sums every file below the current strip's folder, including
                 ' subfolders.
-                spaceIdSize = Helpers.Path.GetSize(Path.GetDirectoryName(Comics.Comic.CurrentFilename), "*.*", SearchOption.AllDirectories)
-                spaceIdMsg = Helpers.Numeric.FormatBytes("%s%u", spaceIdSize)
+                usedSpace = Helpers.Path.GetSize(Path.GetDirectoryName(Comics.Comic.CurrentFilename), "*.*", SearchOption.AllDirectories)
+                usedSpaceMsg = Helpers.Numeric.FormatBytes("%s%u", usedSpace)
                 filesizeMsg = Helpers.Numeric.FormatBytes("%s%u", filesize)
 
                 msg &= ControlChars.NewLine & Comic.Name
@@ -501,7 +501,7 @@ Namespace Forms
                 msg &= ControlChars.NewLine & "   Publisher: " & Comic.PublisherUrl
                 ' Archive support is reported when either redirect URL is set.
                 msg &= ControlChars.NewLine & "   Archive Support: " & ((Comic.PreviousRedirectUrl.Length > 0) OrElse (Comic.NextRedirectUrl.Length > 0)).ToString
-                msg &= ControlChars.NewLine & "   Used Space: " & spaceIdMsg & ControlChars.NewLine
+                msg &= ControlChars.NewLine & "   Used Space: " & usedSpaceMsg & ControlChars.NewLine
 
                 msg &= ControlChars.NewLine & "Comic Flags"
                 msg &= ControlChars.NewLine & "   IsCustom: " & Comic.IsCustom.ToString

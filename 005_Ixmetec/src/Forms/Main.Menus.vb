@@ -38,12 +38,12 @@ Partial Friend Class Main
 
 	Private Sub mnuComics_CheckForUpdates_Click(sender As Object, e As EventArgs) Handles mnuComics_CheckForUpdates.Click
 		' A snapshot of every item, not the live collection, is passed to the check.
-		Dim c As New List(Of ListViewItem)
-		For Each i As ListViewItem In lvwComics.Items
-			c.Add(i)
+		Dim items As New List(Of ListViewItem)
+		For Each item As ListViewItem In lvwComics.Items
+			items.Add(item)
 		Next
 
-		Comics.Update.CheckForComicUpdates(c)
+		Comics.Update.CheckForComicUpdates(items)
 	End Sub
 
 	Private Sub mnuComics_ForceStopUpdateCheck_Click(sender As Object, e As EventArgs) Handles mnuComics_ForceStopUpdateCheck.Click
@@ -477,17 +477,17 @@ Partial Friend Class Main
 			Exit Sub
 		End If
 
-		Dim c As VellaZa.Libraries.Comic.Definition = Nothing
+		Dim comic As VellaZa.Libraries.Comic.Definition = Nothing
 
 		' Mark As Favourite/Unfavourite
-		For Each i As ListViewItem In lvwComics.SelectedItems
-			If TypeOf i.Tag Is VellaZa.Libraries.Comic.Definition Then
-				c = CType(i.Tag, VellaZa.Libraries.Comic.Definition)
-				If Not c Is Nothing Then
+		For Each item As ListViewItem In lvwComics.SelectedItems
+			If TypeOf item.Tag Is VellaZa.Libraries.Comic.Definition Then
+				comic = CType(item.Tag, VellaZa.Libraries.Comic.Definition)
+				If Not comic Is Nothing Then
 					' Each selected definition is toggled on its own, so a mixed selection swaps
 					' states rather than all becoming favourites.
-					c.IsFavourite = Not c.IsFavourite
-					Common.Gui.SetListviewItemImage(Helpers.Update.FindListviewItemByComic(c), False)
+					comic.IsFavourite = Not comic.IsFavourite
+					Common.Gui.SetListviewItemImage(Helpers.Update.FindListviewItemByComic(comic), False)
 				End If
 			Else
 				' Shown once per virtual item in the selection.
@@ -495,21 +495,21 @@ Partial Friend Class Main
 			End If
 		Next
 
-		' c is only non-Nothing if at least one Definition was toggled. The details refresh and
+		' comic is only non-Nothing if at least one Definition was toggled. The details refresh and
 		' the single save then cover the whole batch.
-		If Not c Is Nothing Then
+		If Not comic Is Nothing Then
 			lvwComics_SelectedIndexChanged(Nothing, Nothing)
 			Comics.Comic.Service.SaveVersions()
 		End If
 	End Sub
 
 	Private Sub ctxComics_CheckForUpdate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ctxComics_CheckForUpdate.Click
-		Dim c As New List(Of ListViewItem)
-		For Each i As ListViewItem In lvwComics.SelectedItems
-			c.Add(i)
+		Dim items As New List(Of ListViewItem)
+		For Each item As ListViewItem In lvwComics.SelectedItems
+			items.Add(item)
 		Next
 
-		Comics.Update.CheckForComicUpdates(c)
+		Comics.Update.CheckForComicUpdates(items)
 	End Sub
 
 	Private Sub ctxComics_Remove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ctxComics_Remove.Click
@@ -625,22 +625,22 @@ Partial Friend Class Main
 		Else
 			If lvwComics.SelectedItems.Count = 0 Then Exit Sub
 
-			Dim c As VellaZa.Libraries.Comic.Definition = Nothing
+			Dim comic As VellaZa.Libraries.Comic.Definition = Nothing
 
-			For Each i As ListViewItem In lvwComics.SelectedItems
-				If TypeOf i.Tag Is VellaZa.Libraries.Comic.Definition Then
-					c = CType(i.Tag, VellaZa.Libraries.Comic.Definition)
-					If Not c Is Nothing Then
-						c.MarkAsRead()
-						Common.Gui.SetListviewItemImage(i, False)
+			For Each item As ListViewItem In lvwComics.SelectedItems
+				If TypeOf item.Tag Is VellaZa.Libraries.Comic.Definition Then
+					comic = CType(item.Tag, VellaZa.Libraries.Comic.Definition)
+					If Not comic Is Nothing Then
+						comic.MarkAsRead()
+						Common.Gui.SetListviewItemImage(item, False)
 					End If
 				End If
 			Next
 
-			If Not c Is Nothing Then
+			If Not comic Is Nothing Then
 				' Saved once after the loop, through the parent of the last definition that was
 				' marked. No save happens if no selected item was a Definition.
-				c.Parent.SaveVersions()
+				comic.Parent.SaveVersions()
 			End If
 		End If
 	End Sub
@@ -653,20 +653,20 @@ Partial Friend Class Main
 		Else
 			If lvwComics.SelectedItems.Count = 0 Then Exit Sub
 
-			Dim c As VellaZa.Libraries.Comic.Definition = Nothing
+			Dim comic As VellaZa.Libraries.Comic.Definition = Nothing
 
-			For Each i As ListViewItem In lvwComics.SelectedItems
-				If TypeOf i.Tag Is VellaZa.Libraries.Comic.Definition Then
-					c = CType(i.Tag, VellaZa.Libraries.Comic.Definition)
-					If Not c Is Nothing Then
-						c.MarkAsUnread()
-						Common.Gui.SetListviewItemImage(i, False)
+			For Each item As ListViewItem In lvwComics.SelectedItems
+				If TypeOf item.Tag Is VellaZa.Libraries.Comic.Definition Then
+					comic = CType(item.Tag, VellaZa.Libraries.Comic.Definition)
+					If Not comic Is Nothing Then
+						comic.MarkAsUnread()
+						Common.Gui.SetListviewItemImage(item, False)
 					End If
 				End If
 			Next
 
-			If Not c Is Nothing Then
-				c.Parent.SaveVersions()
+			If Not comic Is Nothing Then
+				comic.Parent.SaveVersions()
 			End If
 		End If
 	End Sub

@@ -124,7 +124,7 @@ Namespace Forms
 
 #Region "Value Changed"
 
-        Private Sub prpSettings_PropertyValueChanged(ByVal s As Object, ByVal e As PropertyValueChangedEventArgs) Handles prpSettings.PropertyValueChanged
+        Private Sub prpSettings_PropertyValueChanged(ByVal sender As Object, ByVal e As PropertyValueChangedEventArgs) Handles prpSettings.PropertyValueChanged
             If Not UserFired Then Exit Sub
 
             SettingsChanged = True
