@@ -261,10 +261,10 @@ Class Archive
 
         If archiveIndex < 0 Then Return Nothing
 
-        Dim currentComicName As String = List(archiveIndex)
+        Dim listedPath As String = List(archiveIndex)
         Dim newPathAndFilename As String
 
-        If Not currentComicName Is Nothing AndAlso currentComicName.Length > 0 Then
+        If Not listedPath Is Nothing AndAlso listedPath.Length > 0 Then
 
             Try
                 ' Rename current comic

@@ -15,7 +15,7 @@ Namespace Common
             Friend Shared Tools As String = IO.Path.Combine(Application, "Tools")
             Friend Shared Plugins As String = IO.Path.Combine(Application, "Plugins")
             Friend Shared Temp As String = IO.Path.GetTempPath
-        End Class ' Paths
+        End Class ' Path
 
         Friend Class File
             Friend Shared Application As String = System.Windows.Forms.Application.ExecutablePath
@@ -38,7 +38,7 @@ Namespace Common
             Friend Shared DeveloperPreview As String = IO.Path.Combine(Path.ApplicationData, "DeveloperPreview.tmp")
 
             Friend Shared Editor As String = IO.Path.Combine(Path.Application, "Definition Editor.exe")
-        End Class ' Files
+        End Class ' File
 
         Friend Class Tools
             Friend Shared Archiver As String = IO.Path.Combine(Path.Tools, "7z.exe")

@@ -47,8 +47,8 @@ Friend Class Log
     Private Sub lnkCopyToClipboard_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkCopyToClipboard.LinkClicked
         ' Each line is a tab, the long time, a tab, the text and a newline.
         Dim Buffer = ""
-        For Each LogItem In Common.Logging.Log
-            With LogItem
+        For Each entry In Common.Logging.Log
+            With entry
                 Buffer &= vbTab & .Time.ToLongTimeString & vbTab & .Text & vbNewLine
             End With
         Next
@@ -64,8 +64,8 @@ Friend Class Log
     End Sub
 
     Private Sub lnkLog_Save_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkLog_Save.LinkClicked
-        Dim SFD As New SaveFileDialog
-        With SFD
+        Dim dialog As New SaveFileDialog
+        With dialog
             .Title = "Enter the filename for the log file..."
             .FileName = "Ixmetec Log.txt"
             If .ShowDialog(Me) = DialogResult.OK Then

@@ -18,10 +18,10 @@ Namespace Forms
             If Not UserFired Then Exit Sub
             If cboCategory.SelectedIndex = -1 Then Exit Sub
 
-            Dim ImageComboItem As ImageComboItem = CType(cboCategory.Items(cboCategory.SelectedIndex), ImageComboItem)
+            Dim categoryItem As ImageComboItem = CType(cboCategory.Items(cboCategory.SelectedIndex), ImageComboItem)
             ' Reassigning SelectedIndex raises this event again, so the category at index 0 is
             ' applied through that call.
-            If ImageComboItem.IsSeperator Then
+            If categoryItem.IsSeperator Then
                 ' Selected a seperator line
                 cboCategory.SelectedIndex = 0
                 Exit Sub
@@ -31,7 +31,7 @@ Namespace Forms
             ' Matching is on the lower-cased display text, so an item's wording must equal one of
             ' these cases exactly. Unmatched text leaves cat at 0, which is cast to ComicsCategory
             ' as is.
-            Select Case ImageComboItem.Text.ToLower
+            Select Case categoryItem.Text.ToLower
                 Case "all comics"
                     cat = ComicsCategory.AllComics
                 Case "default comics"
@@ -331,12 +331,12 @@ Namespace Forms
         End Sub
 
         Private Sub lvwComics_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles lvwComics.DragDrop
-            Dim strFilename() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
+            Dim droppedFiles() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
             Dim strImportPath As String = Nothing
             Dim strCbrFilename As String = Nothing
 
             ' First try and import CBR archive files
-            For Each Filename As String In strFilename
+            For Each Filename As String In droppedFiles
                 If Filename.ToLower.EndsWith(".cbr") Then
                     Helpers.Cbr.Import(Filename)
                     strCbrFilename = Path.GetFileNameWithoutExtension(Filename)
@@ -345,7 +345,7 @@ Namespace Forms
 
             ' No CBR files imported, so try and import a directory
             If strCbrFilename Is Nothing Then
-                For Each Filename As String In strFilename
+                For Each Filename As String In droppedFiles
                     If Not Filename.ToLower.EndsWith(".cbr") AndAlso Helpers.Path.IsDirectory(Filename) Then
                         strImportPath = Filename
                         Exit For
@@ -355,7 +355,7 @@ Namespace Forms
                 If strImportPath Is Nothing Then
                     MessageBox.Show("Only directories can be imported using drag and drop. To import images, please use the File menu.", "Import Directory", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
-                ElseIf strFilename.Length > 1 Then
+                ElseIf droppedFiles.Length > 1 Then
                     MessageBox.Show("Please note that only one directory can be imported at a time. Click on OK to continue.", "Import Directory", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
 
