@@ -68,7 +68,7 @@ Partial Friend Class Main
         ' Copy default Comics.xml with mirrors over to VellaZa\Ixmetec directory
         Locations.CopyDefaultComicsToApplicationDataDirectory(False)
 
-        ' Set the welcome screen image to the one "Checking"
+        ' Show the welcome screen in its colours, with no banner and no comic image
         Gui.SetWelcomeColours()
         Gui.SplashText(Nothing, Nothing, SplashTextType.Hide)
         Gui.SetComicImage(Nothing)

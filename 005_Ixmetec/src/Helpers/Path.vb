@@ -63,16 +63,16 @@ Namespace Helpers
             ' The lowered copies are used only for the comparison. The returned path keeps the
             ' caller's casing, and the extension is appended as supplied. Example: ("Cover",
             ' "jpg") gives "Cover.jpg", while ("Cover.JPG", "jpg") comes back unchanged.
-            Dim pathLoc As String = path.ToLower()
-            Dim extensionLoc As String = extension.ToLower()
+            Dim lowerPath As String = path.ToLower()
+            Dim lowerExtension As String = extension.ToLower()
 
             ' A missing leading dot is added to both copies, so "jpg" and ".jpg" behave the same.
             If Not extension.StartsWith(".", System.StringComparison.OrdinalIgnoreCase) Then
                 extension = "." & extension
-                extensionLoc = "." & extensionLoc
+                lowerExtension = "." & lowerExtension
             End If
 
-            If Not pathLoc.EndsWith(extensionLoc, System.StringComparison.OrdinalIgnoreCase) Then
+            If Not lowerPath.EndsWith(lowerExtension, System.StringComparison.OrdinalIgnoreCase) Then
                 path = path & extension
             End If
 
