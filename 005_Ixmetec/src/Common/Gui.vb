@@ -324,24 +324,24 @@ Namespace Common
             'Valid?
             Dim bitmap As Bitmap = CType(Forms.Main.picComic.Image, Bitmap)
 
-            Dim c As Color = Color.White
+            Dim cornerColor As Color = Color.White
             If bitmap IsNot Nothing Then
-                c = bitmap.GetPixel(0, 0)
+                cornerColor = bitmap.GetPixel(0, 0)
             End If
 
-            Forms.Main.picComic.BackColor = c
-            Forms.Main.panelContainer.BackColor = c
-            Forms.Main.graAltText.LeftColor = c
+            Forms.Main.picComic.BackColor = cornerColor
+            Forms.Main.panelContainer.BackColor = cornerColor
+            Forms.Main.graAltText.LeftColor = cornerColor
 
             'Dynamic altText panel color
-            If c.GetBrightness >= 0.8F Then
-                Forms.Main.graAltText.RightColor = ControlPaint.Dark(c, 0.0F)
+            If cornerColor.GetBrightness >= 0.8F Then
+                Forms.Main.graAltText.RightColor = ControlPaint.Dark(cornerColor, 0.0F)
             Else
-                Forms.Main.graAltText.RightColor = ControlPaint.LightLight(c)
+                Forms.Main.graAltText.RightColor = ControlPaint.LightLight(cornerColor)
             End If
 
             'Dynamic text color
-            If c.GetBrightness <= 0.2F Then
+            If cornerColor.GetBrightness <= 0.2F Then
                 Forms.Main.labAltText.ForeColor = ControlPaint.Dark(Color.White, 0.0F)
             Else
                 Forms.Main.labAltText.ForeColor = Color.Black

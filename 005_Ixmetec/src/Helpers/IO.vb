@@ -131,20 +131,20 @@ Namespace Helpers
 			' One Try wraps both loops, so the first failure stops the remaining deletions without
 			' any report.
 			Try
-				Dim d As DirectoryInfo
+				Dim dirInfo As DirectoryInfo
 				For Each dir As String In dirs
-					d = New DirectoryInfo(dir)
+					dirInfo = New DirectoryInfo(dir)
 					' Read-only entries would make the delete fail. Setting Normal also clears any
 					' other attributes.
-					If ((d.Attributes And FileAttributes.ReadOnly) <> 0) Then d.Attributes = FileAttributes.Normal
-					d = Nothing
+					If ((dirInfo.Attributes And FileAttributes.ReadOnly) <> 0) Then dirInfo.Attributes = FileAttributes.Normal
+					dirInfo = Nothing
 					IO.DeleteDirectory(dir)
 				Next
-				Dim f As FileInfo
+				Dim info As FileInfo
 				For Each file As String In files
-					f = New FileInfo(file)
-					If ((f.Attributes And FileAttributes.ReadOnly) <> 0) Then f.Attributes = FileAttributes.Normal
-					f = Nothing
+					info = New FileInfo(file)
+					If ((info.Attributes And FileAttributes.ReadOnly) <> 0) Then info.Attributes = FileAttributes.Normal
+					info = Nothing
 					IO.DeleteFile(file)
 				Next
 			Catch ex As Exception

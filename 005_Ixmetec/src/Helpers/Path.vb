@@ -640,24 +640,24 @@ Namespace Helpers
 
                 ' Subdirectories are passed to Delete, which calls back into this method before
                 ' removing them. Nested directories are therefore removed as well, not only files.
-                For Each f As String In dirs
+                For Each subdir As String In dirs
                     ' the directory has ReadOnly set, the subsequent directories/files
                     ' may not have it set (as was my case with Microsoft's Project Gallery
                     ' .dll files, leaving an empty directory and files).  So if the main directory
                     ' has ReadOnly set, make sure it's removed so that all other subdirectories/files
                     ' can be deleted
-                    Dim dirinfo As New System.IO.DirectoryInfo(f)
+                    Dim dirinfo As New System.IO.DirectoryInfo(subdir)
                     If (dirinfo.Attributes And System.IO.FileAttributes.ReadOnly) <> 0 Then dirinfo.Attributes = System.IO.FileAttributes.Normal
                     dirinfo = Nothing
-                    Delete(f)
+                    Delete(subdir)
                 Next
 
-                For Each f As String In files
-                    Dim fileInfo As New System.IO.FileInfo(f)
+                For Each file As String In files
+                    Dim fileInfo As New System.IO.FileInfo(file)
                     ' File deletion fails on read-only files, so the flag is cleared first.
                     If (fileInfo.Attributes And System.IO.FileAttributes.ReadOnly) <> 0 Then fileInfo.Attributes = System.IO.FileAttributes.Normal
                     fileInfo = Nothing
-                    IO.DeleteFile(f)
+                    IO.DeleteFile(file)
                 Next
 
             Catch ex As Exception
